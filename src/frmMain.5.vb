@@ -321,7 +321,7 @@ CP02:
 			Dim st1 As String
 			st1 = VB.Format(Now, "yyyy-MM-dd")
 			dtDispBuf.Rows.Add(New Object() {LastHumi, LastTemp, Now, st1})
-			EditDB("INSERT INTO DB(Humi,Temp,aTime,aDate)VALUES('" & LastHumi & "','" & LastTemp & "','" & NextTime & "','" & st1 & "' )")
+			EditDB("INSERT INTO DB(Humi,Temp,aTime,aDate)VALUES('" & LastHumi & "','" & LastTemp & "','" & Now & "','" & st1 & "' )")
 			Debug.Print(dtDispBuf.Rows.Count)
 			NextTime = Date.Now.AddSeconds(IntervalTimer)
 			FirstTime = False

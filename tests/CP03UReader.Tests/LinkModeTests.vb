@@ -1,0 +1,67 @@
+Imports System.IO
+Imports Xunit
+Imports CP03UReader
+
+Public Class LinkModeTests
+    Private Shared ReadOnly SecondsIni As String() = {"TempType = C", "SavePath = ''", "ComPort = COM1", "Interval = 2", "TimeMode = Second", "Note = Memo"}
+
+    Private Shared Function Main() As frmMain
+        Return CP03UReader.My.MyProject.Forms.frmMain
+    End Function
+
+    <Fact>
+    Public Sub StartLogsTheLoggersReadingsStopSavesThemAndARestartLoadsThem()
+        NewStart(SecondsIni)
+        Dim saved As String = Path.Combine(Folder, "link.rec")
+        Dim shown As DataTable = Nothing
+        Using New LoggerStandIn("0250", "45.5,21.5", "50.0,-25.0")
+            Run(Sub()
+                    Main.Show()
+                    Answers.Enqueue("Yes")
+                    Main.btnStart.PerformClick()
+                    Assert.Equal("/dev/ttyUSB0", Main.MSComm1.PortName)
+                    WaitFor(Function() Main.dtDispBuf.Select("Humi = 50").Length > 0)
+                    Answers.Enqueue("Yes")
+                    Answers.Enqueue(saved)
+                    Main.BtnStop.PerformClick()
+                    shown = Main.dtDispBuf.Copy()
+                End Sub)
+        End Using
+        Assert.Equal(45.5, CDbl(shown.Rows(0)("Humi")))
+        Assert.Equal(21.5, CDbl(shown.Rows(0)("Temp")))
+        Dim logged As DataTable = Table("DrData1E.accdb")
+        Assert.Equal(shown.Rows.Count, logged.Rows.Count)
+        For i As Integer = 0 To logged.Rows.Count - 1
+            Assert.Equal(CDbl(shown.Rows(i)("Humi")), CDbl(logged.Rows(i)("Humi")))
+            Assert.Equal(CDbl(shown.Rows(i)("Temp")), CDbl(logged.Rows(i)("Temp")))
+            Assert.InRange(CDate(logged.Rows(i)("aTime")), Now.AddMinutes(-1), Now)
+        Next
+        Dim lines As String() = File.ReadAllLines(saved)
+        Assert.Equal({"***HUMI,TEMP,TIME***", "Interval=2 minute"}, lines.Take(2))
+        Assert.Equal(shown.Rows.Count + 2, lines.Length)
+        Assert.StartsWith("45.5,21.5," & Format(Now, "yyyy/MM/dd"), lines(2))
+        Assert.Contains(lines, Function(line) line.StartsWith("50.0,-25.0,"))
+
+        Run(Sub()
+                Main.Show()
+                Assert.Equal(logged.Rows.Count, Main.dtDispBuf.Rows.Count)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheLiveReadingShowsATemperatureBelowZeroInDegreesCAndF()
+        NewStart(SecondsIni)
+        Using New LoggerStandIn("0250", "40.0,-25.0")
+            Run(Sub()
+                    Main.Show()
+                    Answers.Enqueue("Yes")
+                    Main.btnStart.PerformClick()
+                    WaitFor(Function() Main.lblTemp.Text = "-25")
+                    Assert.Equal("40", Main.lblHumi.Text)
+                    Main.Button3.PerformClick()
+                    WaitFor(Function() Main.lblTemp.Text = "-13")
+                    Main.BtnStop.PerformClick()
+                End Sub)
+        End Using
+    End Sub
+End Class
