@@ -68,12 +68,14 @@ Public Module Ui
         Loop
     End Sub
 
-    ''' <summary>A fresh start: Humidity.ini with these lines, and table DB holding the given rows.</summary>
+    ''' <summary>A fresh start: no files that tests write, Humidity.ini with these lines, and table DB holding the given rows.</summary>
     Public Sub NewStart(ByVal ini As String(), ParamArray rows As Object()())
         Environment.CurrentDirectory = Folder
         Answers.Clear()
         Messages.Clear()
-        File.Delete(Path.Combine(Folder, "Humidity.ini"))
+        For Each written As String In Directory.GetFiles(Folder, "*.rec").Concat(Directory.GetFiles(Folder, "*.CSV")).Concat({Path.Combine(Folder, "Humidity.ini")})
+            File.Delete(written)
+        Next
         If ini IsNot Nothing Then File.WriteAllLines(Path.Combine(Folder, "Humidity.ini"), ini)
         Dim data As New DataSet("DrData1E")
         Dim table As DataTable = data.Tables.Add("DB")
@@ -109,9 +111,11 @@ Public Module Ui
                     Messages.Add(CStr(Field(form, "msgbox_text")))
                     form.DialogResult = If(Answers.Count = 0, DialogResult.Cancel, CType([Enum].Parse(GetType(DialogResult), Answers.Dequeue()), DialogResult))
                 Case "DialogForm"
+                    ' Clicked after this tick, so that a dialog it opens is answered too.
                     Dim dialog As Object = Field(form, "owner")
                     CType(Field(dialog, "fileNameComboBox"), ComboBox).Text = Answers.Dequeue()
-                    CType(Field(dialog, "openSaveButton"), Button).PerformClick()
+                    Dim save As Button = CType(Field(dialog, "openSaveButton"), Button)
+                    form.BeginInvoke(New Action(AddressOf save.PerformClick))
             End Select
         Next
     End Sub
