@@ -192,6 +192,7 @@ Partial Public Class frmMain
          ' eTemp holds Celsius, so Fahrenheit is converted only for display. For example, 25
          ' becomes 25 × 1.8 + 32 = 77.0.
          strB(4) = Format(eTemp(n) * 1.8 + 32, "0.0")
+         lblTemp.Text = strB(4)
          strB(5) = lblT10.Text
          strA = strB(0) & strB(1) & strB(2) & strB(3) & strB(4) & strB(5)
 

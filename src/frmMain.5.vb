@@ -403,9 +403,12 @@ CP02:
 	End Sub
 	
 	Private Sub PreviewToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PreviewToolStripMenuItem.Click
+		Dim Controller As Printing.PrintController = PrintDocument1.PrintController
 		PrintDocument1.DefaultPageSettings.Landscape = True
 		PrintDocument1.DefaultPageSettings = PageSetupDialog1.PageSettings
 		PrintPreviewDialog1.ShowDialog()
+		' Mono's preview leaves its own controller on the document, and Print would draw into it.
+		PrintDocument1.PrintController = Controller
 	End Sub
 	
 	Private Sub PrintToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PrintToolStripMenuItem.Click
@@ -529,9 +532,8 @@ CP02:
 		If My.Computer.FileSystem.FileExists(T) Then
 			For i = 0 To dtDispBuf.Rows.Count - 1
 				
-				' "hh" is the 12-hour clock with no AM/PM marker, and seconds are always written
-				' as ":00".
-				st1 = VB.Format(dtDispBuf.Rows(i)("aTime"), "yyyy/MM/dd hh:mm") & ":00"
+				' Seconds are always written as ":00".
+				st1 = VB.Format(dtDispBuf.Rows(i)("aTime"), "yyyy/MM/dd HH:mm") & ":00"
 				st2 = VB.Format(dtDispBuf.Rows(i)("Humi"), "0.0")
 				If EuropeType Then st2 = ToUSFormat(st2)
 				Dim st3 As String

@@ -323,14 +323,14 @@ Partial Public Class frmMain
         If My.Computer.FileSystem.FileExists(T0) Then
 
             Dim ir As Integer
-            For ir = 0 To dt0.Rows.Count - 1
-                T1 = Format(dt0.Rows(ir)("aTime"), "yyyy/MM/dd HH:mm") & ":00"
+            For ir = 0 To dtDispBuf.Rows.Count - 1
+                T1 = Format(dtDispBuf.Rows(ir)("aTime"), "yyyy/MM/dd HH:mm") & ":00"
 
-                S1 = dt0.Rows(ir)("Humi").ToString
+                S1 = dtDispBuf.Rows(ir)("Humi").ToString
                 S1 = Format(CSng(S1), "0.0")
                 If EuropeType Then S1 = ToUSFormat(S1)
 
-                S2 = dt0.Rows(ir)("Temp").ToString
+                S2 = dtDispBuf.Rows(ir)("Temp").ToString
                 S2 = Format(CSng(S2), "0.0")
                 If EuropeType Then S2 = ToUSFormat(S2)
 

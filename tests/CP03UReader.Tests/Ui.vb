@@ -6,8 +6,9 @@ Imports System.Windows.Forms
 
 ''' <summary>
 ''' Runs the program's forms on one thread, as the program does, and answers the message boxes
-''' and file dialogs that they open: each takes the next answer queued in Answers ("Yes", "No",
-''' "OK" for a message box, a path for a file dialog); a message box with none is cancelled.
+''' and dialogs that they open: each takes the next answer queued in Answers ("Yes", "No", "OK"
+''' for a message box or a print dialog, a path for a file dialog); a message box with none is
+''' cancelled.
 ''' </summary>
 <Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
 
@@ -89,6 +90,21 @@ Public Module Ui
         data.WriteXml(Path.Combine(Folder, "DrData1E.accdb"), XmlWriteMode.WriteSchema)
     End Sub
 
+    ''' <summary>Runs xdotool with these arguments and gives what it prints.</summary>
+    Public Function Xdotool(ByVal arguments As String) As String
+        Dim run As New ProcessStartInfo("xdotool", arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using xdo As Process = Process.Start(run)
+            Dim output As String = xdo.StandardOutput.ReadToEnd()
+            xdo.WaitForExit()
+            Return output.Trim()
+        End Using
+    End Function
+
+    ''' <summary>Moves the pointer to a point of the control and clicks there if asked, as the user would.</summary>
+    Public Sub Pointer(ByVal control As Control, ByVal x As Integer, ByVal y As Integer, Optional ByVal click As Boolean = False)
+        Xdotool("mousemove --window " & control.Handle.ToInt64() & " " & x & " " & y & If(click, " click 1", ""))
+    End Sub
+
     Public Function Table(ByVal fileName As String) As DataTable
         Dim data As New DataSet
         data.ReadXml(Path.Combine(Folder, fileName), XmlReadMode.ReadSchema)
@@ -113,9 +129,20 @@ Public Module Ui
                 Case "DialogForm"
                     ' Clicked after this tick, so that a dialog it opens is answered too.
                     Dim dialog As Object = Field(form, "owner")
-                    CType(Field(dialog, "fileNameComboBox"), ComboBox).Text = Answers.Dequeue()
-                    Dim save As Button = CType(Field(dialog, "openSaveButton"), Button)
-                    form.BeginInvoke(New Action(AddressOf save.PerformClick))
+                    Dim button As Button
+                    If TypeOf dialog Is FileDialog Then
+                        CType(Field(dialog, "fileNameComboBox"), ComboBox).Text = Answers.Dequeue()
+                        button = CType(Field(dialog, "openSaveButton"), Button)
+                    Else
+                        button = CType(If(Answers.Dequeue() = "OK", form.AcceptButton, form.CancelButton), Button)
+                    End If
+                    form.BeginInvoke(New Action(AddressOf button.PerformClick))
+                Case "PrintPreviewDialog"
+                    ' Closed once it has drawn its pages.
+                    Dim pages As Array = CType(Field(CType(form, PrintPreviewDialog).PrintPreviewControl, "page_infos"), Array)
+                    If pages Is Nothing Then Continue For
+                    Messages.Add("Preview of " & pages.Length & " page")
+                    form.Close()
             End Select
         Next
     End Sub
