@@ -53,11 +53,11 @@ Public Class frmLimitCounter
             ' maximum 1000 values
             i = 0
 
-            cmbStartTime.Items.Add(aTime(0))
-            cmbEndTime.Items.Add(aTime(iDspBuf - 1))
+            cmbStartTime.Items.Add(frmMain.dtDispBuf.Rows(0).Item("aTime").ToString)
+            cmbEndTime.Items.Add(frmMain.dtDispBuf.Rows(iDspBuf - 1).Item("aTime").ToString)
             While i < iDspBuf
-                cmbStartTime.Items.Add(aTime(i))
-                cmbEndTime.Items.Add(aTime(i))
+                cmbStartTime.Items.Add(frmMain.dtDispBuf.Rows(i).Item("aTime").ToString)
+                cmbEndTime.Items.Add(frmMain.dtDispBuf.Rows(i).Item("aTime").ToString)
                 i += iDspBuf / 1000
             End While
 
