@@ -270,6 +270,10 @@ Public Class frmLimitCounter
                 lblExceed.Text = DateTime2String(ExceedTime)
             End If
         End If
+        ' Mono's grid misses rows added to the table it is bound to, so it shows a copy.
+        DataGridView1.DataSource = dtFLdata.Copy()
+        DataGridView1.Columns(0).Width = 160
+        DataGridView1.Columns(1).Width = 160
 
     End Sub
 

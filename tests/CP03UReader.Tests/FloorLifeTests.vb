@@ -25,8 +25,11 @@ Public Class FloorLifeTests
         Return CP03UReader.My.MyProject.Forms.frmLimitCounter
     End Function
 
-    Private Shared Function Periods(ByVal counter As frmLimitCounter) As DataTable
-        Return CType(counter.GroupBox2.Controls.OfType(Of Windows.Forms.DataGridView)().Single().DataSource, DataTable)
+    ' The periods as the grid shows them: start, end and share of the span.
+    Private Shared Function Periods(ByVal counter As frmLimitCounter) As String()()
+        Dim grid As Windows.Forms.DataGridView = counter.GroupBox2.Controls.OfType(Of Windows.Forms.DataGridView)().Single()
+        Return grid.Rows.Cast(Of Windows.Forms.DataGridViewRow).Where(Function(row) Not row.IsNewRow).Select(
+            Function(row) row.Cells.Cast(Of Windows.Forms.DataGridViewCell).Select(Function(cell) Convert.ToString(cell.Value)).ToArray()).ToArray()
     End Function
 
     <Fact>
@@ -58,12 +61,10 @@ Public Class FloorLifeTests
                 counter.OptHumi.Checked = True
                 counter.txtValue.Text = "60"
                 counter.cmdGO.PerformClick()
-                Dim found As DataTable = Periods(counter)
-                Assert.Equal(2, found.Rows.Count)
-                Assert.Equal(Midnight.AddHours(1), CDate(found.Rows(0)(0)))
-                Assert.Equal(Midnight.AddHours(3).ToString(), found.Rows(0)(1))
-                Assert.Equal("22.22222%", found.Rows(0)(2))
-                Assert.Equal(Midnight.AddHours(5), CDate(found.Rows(1)(0)))
+                Dim found As String()() = Periods(counter)
+                Assert.Equal(2, found.Length)
+                Assert.Equal({Midnight.AddHours(1).ToString(), Midnight.AddHours(3).ToString(), "22.22222%"}, found(0))
+                Assert.Equal({Midnight.AddHours(5).ToString(), Midnight.AddHours(7).ToString(), "22.22222%"}, found(1))
                 Assert.Equal("0 Day, 09:00:00", counter.lblTotalTime.Text)
                 Assert.Equal("0 Day, 05:00:00", counter.lblExceed.Text)
                 Assert.Equal("55.55556%", counter.lblPercent.Text)
@@ -87,10 +88,10 @@ Public Class FloorLifeTests
                 counter.txtValue.Text = "77"
                 counter.cmbStartTime.Text = Midnight.AddHours(1).ToString()
                 counter.cmdGO.PerformClick()
-                Dim found As DataTable = Periods(counter)
-                Assert.Equal(2, found.Rows.Count)
-                Assert.Equal(Midnight.AddHours(2), CDate(found.Rows(0)(0)))
-                Assert.Equal(Midnight.AddHours(4), CDate(found.Rows(1)(0)))
+                Dim found As String()() = Periods(counter)
+                Assert.Equal(2, found.Length)
+                Assert.Equal(Midnight.AddHours(2).ToString(), found(0)(0))
+                Assert.Equal(Midnight.AddHours(4).ToString(), found(1)(0))
                 Assert.Equal("0 Day, 04:00:00", counter.lblTotalTime.Text)
                 Assert.Equal("50.00000%", counter.lblPercent.Text)
             End Sub)
@@ -109,7 +110,7 @@ Public Class FloorLifeTests
                 counter.txtValue.Text = "60"
                 counter.cmbEndTime.Text = "later"
                 counter.cmdGO.PerformClick()
-                Assert.Equal(0, Periods(counter).Rows.Count)
+                Assert.Empty(Periods(counter))
             End Sub)
         Assert.Equal({"No file found, Please open a file for counter.", "Value incorrect.", "Value incorrect.", "The time value incorrect."}, Messages)
     End Sub
