@@ -21,6 +21,7 @@ Public Class LinkModeTests
                     Main.btnStart.PerformClick()
                     Assert.Equal("/dev/ttyUSB0", Main.MSComm1.PortName)
                     WaitFor(Function() Main.dtDispBuf.Select("Humi = 50").Length > 0)
+                    WaitFor(Function() Main.lblTime1.Text = Format(CDate(Main.dtDispBuf.Rows(0)("aTime")), "HH:mm:ss"))
                     Answers.Enqueue("Yes")
                     Answers.Enqueue(saved)
                     Main.BtnStop.PerformClick()
