@@ -4,20 +4,21 @@ Imports System.Reflection
 Imports System.Threading
 Imports System.Windows.Forms
 
+<Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Runs the program's forms on one thread, as the program does, and answers the message boxes
 ''' and dialogs that they open: each takes the next answer queued in Answers ("Yes", "No", "OK"
 ''' for a message box or a print dialog, a path for a file dialog); a message box with none is
 ''' cancelled.
 ''' </summary>
-<Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
-
 Public Module Ui
     Public ReadOnly Answers As New Queue(Of String)
     Public ReadOnly Messages As New List(Of String)
     Private ReadOnly Work As New BlockingCollection(Of Action)
     Private UiThread As Thread
     Private Answerer As Windows.Forms.Timer
+    Private Failure As Exception
 
     Public ReadOnly Folder As String = AppDomain.CurrentDomain.BaseDirectory
 
@@ -34,19 +35,19 @@ Public Module Ui
                 UiThread.Start()
             End If
         End SyncLock
-        Dim failure As Exception = Nothing
+        Failure = Nothing
         Using done As New ManualResetEventSlim()
             Work.Add(Sub()
                          Try
                              If Answerer Is Nothing Then
-                                 AddHandler Application.ThreadException, Sub(sender, e) failure = If(failure, e.Exception)
+                                 AddHandler Application.ThreadException, Sub(sender, e) Failure = If(Failure, e.Exception)
                                  Answerer = New Windows.Forms.Timer With {.Interval = 50}
                                  AddHandler Answerer.Tick, AddressOf Answer
                                  Answerer.Start()
                              End If
                              action()
                          Catch ex As Exception
-                             failure = ex
+                             Failure = ex
                          Finally
                              For Each form As Form In Application.OpenForms.Cast(Of Form).ToList()
                                  form.Close()
@@ -56,7 +57,7 @@ Public Module Ui
                      End Sub)
             done.Wait()
         End Using
-        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+        If Failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(Failure).Throw()
     End Sub
 
     ''' <summary>Lets the forms run until the condition holds; fails after the given seconds.</summary>
