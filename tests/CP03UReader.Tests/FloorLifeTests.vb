@@ -5,10 +5,6 @@ Imports CP03UReader
 Public Class FloorLifeTests
     Private Shared ReadOnly Midnight As Date = #12/14/2026#
 
-    Private Shared Function Main() As frmMain
-        Return CP03UReader.My.MyProject.Forms.frmMain
-    End Function
-
     ' Shows readings an hour apart from midnight on, as Open File does, and opens the counter.
     Private Shared Function OpenCounter(ByVal humidity As Double(), ByVal temperature As Double()) As frmLimitCounter
         Dim lines As New List(Of String) From {"***HUMI,TEMP,TIME***", "Interval=60 minute"}

@@ -5,10 +5,6 @@ Imports CP03UReader
 Public Class LinkModeTests
     Private Shared ReadOnly SecondsIni As String() = {"TempType = C", "SavePath = ''", "ComPort = COM1", "Interval = 2", "TimeMode = Second", "Note = Memo"}
 
-    Private Shared Function Main() As frmMain
-        Return CP03UReader.My.MyProject.Forms.frmMain
-    End Function
-
     <Fact>
     Public Sub StartLogsTheLoggersReadingsStopSavesThemAndARestartLoadsThem()
         NewStart(SecondsIni)

@@ -3,10 +3,6 @@ Imports Xunit
 Imports CP03UReader
 
 Public Class LoggerWindowTests
-    Private Shared Function Main() As frmMain
-        Return CP03UReader.My.MyProject.Forms.frmMain
-    End Function
-
     Private Shared Function Adapter() As frmAdapter
         Return CP03UReader.My.MyProject.Forms.frmAdapter
     End Function

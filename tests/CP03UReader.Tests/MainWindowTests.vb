@@ -8,10 +8,6 @@ Public Class MainWindowTests
     Private Const HumiTempTime As String = "***HUMI,TEMP,TIME***"
     Private Shared ReadOnly Afternoon As Date = #12/14/2026 1:00:00 PM#
 
-    Private Shared Function Main() As frmMain
-        Return CP03UReader.My.MyProject.Forms.frmMain
-    End Function
-
     ' A readings file of the given header with one reading a minute from the afternoon on.
     Private Shared Function RecFile(ByVal name As String, ByVal header As String, ByVal count As Integer) As String
         Dim lines As New List(Of String) From {header, "Interval=5 minute"}

@@ -1,6 +1,5 @@
 Imports System.IO
 Imports Xunit
-Imports CP03UReader
 
 Public Class StartTests
     <Fact>
@@ -8,10 +7,10 @@ Public Class StartTests
         NewStart(Nothing, {45.5, 21.5, Now.AddMinutes(-5), Format(Now, "yyyy-MM-dd")},
                  {50.0, 22.0, Now.AddDays(-40), Format(Now.AddDays(-40), "yyyy-MM-dd")})
         Run(Sub()
-                Dim main As frmMain = CP03UReader.My.MyProject.Forms.frmMain
-                main.Show()
-                Assert.Equal(1, main.dtDispBuf.Rows.Count)
-                Assert.Equal(45.5, CDbl(main.dtDispBuf.Rows(0)("Humi")))
+                Main.Show()
+                Assert.Equal(1, Main.dtDispBuf.Rows.Count)
+                Assert.Equal(45.5, CDbl(Main.dtDispBuf.Rows(0)("Humi")))
+                Assert.NotNull(Main.picBox1.Image)
             End Sub)
         Assert.Equal(1, Table("DrData1E.accdb").Rows.Count)
         Assert.Equal({"TempType = C", "SavePath = '" & Folder.TrimEnd("/"c) & "'", "ComPort = COM1", "Interval = 1", "TimeMode = Minute", "Note = Memo"},

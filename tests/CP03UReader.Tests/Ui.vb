@@ -22,6 +22,11 @@ Public Module Ui
 
     Public ReadOnly Folder As String = AppDomain.CurrentDomain.BaseDirectory
 
+    ''' <summary>The main window, as My.Forms makes it.</summary>
+    Public Function Main() As CP03UReader.frmMain
+        Return CP03UReader.My.MyProject.Forms.frmMain
+    End Function
+
     Public Sub Run(ByVal action As Action)
         SyncLock Work
             If UiThread Is Nothing Then
