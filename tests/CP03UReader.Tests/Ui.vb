@@ -27,6 +27,13 @@ Public Module Ui
         Return CP03UReader.My.MyProject.Forms.frmMain
     End Function
 
+    ''' <summary>Start on the main window, answering that the interval is right.</summary>
+    Public Sub StartLinkMode()
+        If Not Main.Visible Then Main.Show()
+        Answers.Enqueue("Yes")
+        Main.btnStart.PerformClick()
+    End Sub
+
     Public Sub Run(ByVal action As Action)
         SyncLock Work
             If UiThread Is Nothing Then
