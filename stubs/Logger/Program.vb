@@ -1,8 +1,9 @@
 ' Stand-in for the temperature and humidity logger, a device. It speaks the logger's protocol on
 ' standard input and output, which socat joins to a pseudo-terminal linked as /dev/ttyUSB0:
-'   socat pty,link=/dev/ttyUSB0,raw,echo=0 EXEC:"mono Logger.exe readings.txt [battery]"
+'   socat pty,link=/dev/ttyUSB0,raw,echo=0 EXEC:"mono Logger.exe readings.txt [battery [model]]"
 ' Each "humidity,temperature" line of the readings file is a stored record at start, and each R9
-' answers the next line in turn. The battery's raw value is given in hex (0250 if left out).
+' answers the next line in turn. The battery's raw value is given in hex (0250 if left out), and
+' the model's name is what G2 answers (CP03U SHT31 if left out).
 ' A command is "!!", a code and CR (a stray LF is skipped); each answer ends in CR LF.
 Imports System.IO
 Imports System.Text
@@ -15,6 +16,7 @@ Module Program
     Private ReadOnly Readings As New List(Of Byte())
     Private NextReading As Integer
     Private Battery As Integer
+    Private Model As String
 
     Sub Main(ByVal args As String())
         For Each line As String In File.ReadAllLines(args(0))
@@ -27,6 +29,7 @@ Module Program
             Records.Add(record)
         Next
         Battery = If(args.Length > 1, Convert.ToInt32(args(1), 16), &H250)
+        Model = If(args.Length > 2, args(2), "CP03U SHT31")
         For i As Integer = 0 To Settings.Length - 1
             Settings(i) = &HFF
         Next
@@ -79,7 +82,7 @@ Module Program
         Dim arg As String = command.Substring(code.Length)
         Select Case code
             Case "G2"
-                Return "CP03U SHT31"
+                Return Model
             Case "G3"
                 Return If(Settings(&H1A03) = 1, "01", "00")
             Case "R9"

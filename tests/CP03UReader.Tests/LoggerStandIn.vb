@@ -2,7 +2,8 @@ Imports System.IO
 
 ''' <summary>
 ''' The logger's stand-in attached at /dev/ttyUSB0 by socat, as the README's start command
-''' attaches it, holding the given "humidity,temperature" lines.
+''' attaches it, holding the given "humidity,temperature" lines. The battery's raw value in hex
+''' may be followed by a space and the model's name, for a logger other than an SHT31 one.
 ''' </summary>
 Public Class LoggerStandIn
     Implements IDisposable

@@ -9,8 +9,8 @@ Imports System.Windows.Forms
 ''' <summary>
 ''' Runs the program's forms on one thread, as the program does, and answers the message boxes
 ''' and dialogs that they open: each takes the next answer queued in Answers ("Yes", "No", "OK"
-''' for a message box or a print dialog, a path for a file dialog); a message box with none is
-''' cancelled.
+''' for a message box or a print dialog, a path or "Cancel" for a file dialog); a message box
+''' with none is cancelled.
 ''' </summary>
 Public Module Ui
     Public ReadOnly Answers As New Queue(Of String)
@@ -115,7 +115,7 @@ Public Module Ui
 
     ''' <summary>Moves the pointer to a point of the control and clicks there if asked, as the user would.</summary>
     Public Sub Pointer(ByVal control As Control, ByVal x As Integer, ByVal y As Integer, Optional ByVal click As Boolean = False)
-        Xdotool("mousemove --window " & control.Handle.ToInt64() & " " & x & " " & y & If(click, " click 1", ""))
+        Xdotool("mousemove --window " & control.Handle.ToInt64() & " -- " & x & " " & y & If(click, " click 1", ""))
     End Sub
 
     Public Function Table(ByVal fileName As String) As DataTable
@@ -143,11 +143,12 @@ Public Module Ui
                     ' Clicked after this tick, so that a dialog it opens is answered too.
                     Dim dialog As Object = Field(form, "owner")
                     Dim button As Button
-                    If TypeOf dialog Is FileDialog Then
-                        CType(Field(dialog, "fileNameComboBox"), ComboBox).Text = Answers.Dequeue()
+                    Dim answer As String = Answers.Dequeue()
+                    If TypeOf dialog Is FileDialog AndAlso answer <> "Cancel" Then
+                        CType(Field(dialog, "fileNameComboBox"), ComboBox).Text = answer
                         button = CType(Field(dialog, "openSaveButton"), Button)
                     Else
-                        button = CType(If(Answers.Dequeue() = "OK", form.AcceptButton, form.CancelButton), Button)
+                        button = CType(If(answer = "OK", form.AcceptButton, form.CancelButton), Button)
                     End If
                     form.BeginInvoke(New Action(AddressOf button.PerformClick))
                 Case "PrintPreviewDialog"
