@@ -84,7 +84,8 @@ NextFind:
         tmpstring = "!!R11A00" & vbCr
         frmMain.Send2Com(tmpstring, 2, vbCrLf)
         CP03_Interval = Microsoft.VisualBasic.Left(txtReceive, 2)
-        frmMain.Cob1.Text = CInt(CP03_Interval)
+        ' Val reads an SHT31's minutes and stops at a hex code's letter; codes are mapped below.
+        frmMain.Cob1.Text = Val(CP03_Interval)
         frmMain.Label3.Text = "Minute"
         CP03_WDTC = Mid(txtReceive, 3, 2)
         CP03_TempMode = Mid(txtReceive, 5, 2)
@@ -105,10 +106,10 @@ NextFind:
                 Case "08"
                     cob1.Text = 6
                     frmMain.Cob1.Text = 6
-                Case "12"
+                Case "0C"
                     cob1.Text = 9
                     frmMain.Cob1.Text = 9
-                Case "16"
+                Case "10"
                     cob1.Text = 12
                     frmMain.Cob1.Text = 12
             End Select
@@ -354,7 +355,11 @@ Errorhand:
         cmd = "!!R3" & vbCr
         frmMain.Send2Com(cmd, 2, vbCrLf)
         Debug.Print(txtReceive)
-        If txtReceive = "" Then Exit Sub
+        If txtReceive = "" Then
+            ReadEEP.Enabled = True
+            Timer2.Enabled = True
+            Exit Sub
+        End If
         ' The record count is used only for progress display during the read.
         Currently = CLng("&h" & Microsoft.VisualBasic.Left(txtReceive, 6))
 
@@ -396,6 +401,9 @@ Errorhand:
             Else
                 ComTime &= Microsoft.VisualBasic.Left(txtReceive, Len(txtReceive) - 2)
             End If
+            ' J counts the records read so far, ten hex characters each.
+            J = Len(ComTime) / 10
+            If J > Currently Then J = Currently
             I += 4096
             ProgressBar1.Value = J / Currently * 100
             lblPre.Text = Format(J / Currently * 100, "0") & " %"
@@ -417,7 +425,8 @@ Errorhand:
             ' Each record is ten hex characters: four for humidity, then four for temperature. The
             ' last two are not decoded.
             tmpstr = Mid(ComTime, J * 10 + 1, 10)
-            If tmpstr = "FFFFFFFFFF" Then
+            ' Blocks full to their last record end without an FF record.
+            If tmpstr = "FFFFFFFFFF" Or tmpstr = "" Then
                 Exit Do
             End If
             HumiData = CInt("&H" & Microsoft.VisualBasic.Left(tmpstr, 4)) / 10

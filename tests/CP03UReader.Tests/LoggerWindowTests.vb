@@ -77,7 +77,20 @@ Public Class LoggerWindowTests
                     Assert.Equal("0", window.lblRecorded.Text)
                 End Sub)
         End Using
-        Assert.Equal({"Done!", "Done!"}, Messages)
+
+        ' A logger other than an SHT31 one keeps the interval as a code, and reads it back.
+        Using New LoggerStandIn("0250 CP03U", "45.5,21.5")
+            Run(Sub()
+                    Dim window As frmAdapter = OpenLoggerWindow()
+                    window.cob1.Text = "9"
+                    window.optF.Checked = True
+                    window.cmdSetup.PerformClick()
+                    window.Close()
+                    Assert.Equal("9", OpenLoggerWindow().cob1.Text)
+                    Assert.Equal("9", Main.Cob1.Text)
+                End Sub)
+        End Using
+        Assert.Equal({"Done!", "Done!", "Done!"}, Messages)
     End Sub
 
     <Fact>
@@ -123,18 +136,21 @@ Public Class LoggerWindowTests
         Next
     End Sub
 
+    ' 900 records end inside the second block; 4096 fill five blocks to their last byte.
     <Fact>
     Public Sub LoadStopsAtUnwrittenMemory()
         NewStart(Nothing)
-        Dim readings As String() = Enumerable.Range(0, 900).Select(Function(i) (i Mod 100) & ".5,-" & (i Mod 40) & ".5").ToArray()
-        Using New LoggerStandIn("0250", readings)
-            Run(Sub()
-                    Answers.Enqueue("No")
-                    OpenLoggerWindow().ReadEEP.PerformClick()
-                    Assert.Equal(900, Main.dtDispBuf.Rows.Count)
-                    Assert.Equal(99.5, CDbl(Main.dtDispBuf.Rows(899)("Humi")))
-                    Assert.Equal(-19.5, CDbl(Main.dtDispBuf.Rows(899)("Temp")))
-                End Sub)
-        End Using
+        For Each count As Integer In {900, 4096}
+            Dim readings As String() = Enumerable.Range(0, count).Select(Function(i) (i Mod 100) & ".5,-" & (i Mod 40) & ".5").ToArray()
+            Using New LoggerStandIn("0250", readings)
+                Run(Sub()
+                        Answers.Enqueue("No")
+                        OpenLoggerWindow().ReadEEP.PerformClick()
+                        Assert.Equal(count, Main.dtDispBuf.Rows.Count)
+                        Assert.Equal((count - 1) Mod 100 + 0.5, CDbl(Main.dtDispBuf.Rows(count - 1)("Humi")))
+                        Assert.Equal(-((count - 1) Mod 40 + 0.5), CDbl(Main.dtDispBuf.Rows(count - 1)("Temp")))
+                    End Sub)
+            End Using
+        Next
     End Sub
 End Class
