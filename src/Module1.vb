@@ -227,15 +227,15 @@ tm:
     End Function
     Function DateTime2String(ByVal cc As Double) As String
         Dim splitchar As String
-        ' The separator must match the one the number-to-string conversion produces, or the day
-        ' part stays empty.
+        ' The separator must match the one the number-to-string conversion produces.
         splitchar = IIf(EuropeType, ",", ".")
 
         Dim Body As String
         Dim xx As Integer
         Dim xyz As String = cc
-        Dim abc As String = ""
-        ' In exponent form, or with no separator, the day part stays empty.
+        Dim abc As String = Fix(cc)
+        ' In exponent form, or with no separator, the day part stays the whole days of cc, so 2
+        ' gives "2 Days, 00:00:00".
         If InStr(xyz, "E-") <> 0 Then GoTo lp
         If EuropeType Then
             If InStr(xyz, splitchar) <> 0 Then

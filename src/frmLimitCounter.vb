@@ -194,10 +194,10 @@ Public Class frmLimitCounter
                 '----------------------------------
             Next i
 
-            ' A period still open after the last row is closed at the final buffer row, since the
-            ' For loop leaves i at ending. It adds to the total but gets no grid row.
+            ' A period still open after the last row is closed at the end of the span. It adds to
+            ' the total but gets no grid row.
             If AnyPeriod Then
-                aTime1 = frmMain.dtDispBuf.Rows(i - 1)("aTime")
+                aTime1 = cmbEndTime.Text
                 aTime2 = CDate(aTime1)
                 AlarmCountOA = aTime2.ToOADate
                 ExceedTime = ExceedTime + AlarmCountOA - FirstExceedOA
@@ -255,7 +255,7 @@ Public Class frmLimitCounter
                 End If
             Next i
             If AnyPeriod Then
-                aTime1 = frmMain.dtDispBuf.Rows(i - 1)("aTime")
+                aTime1 = cmbEndTime.Text
                 aTime2 = CDate(aTime1)
                 AlarmCountOA = aTime2.ToOADate
                 ExceedTime = ExceedTime + AlarmCountOA - FirstExceedOA

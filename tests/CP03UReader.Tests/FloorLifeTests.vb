@@ -67,6 +67,12 @@ Public Class FloorLifeTests
 
                 Answers.Enqueue(saved)
                 counter.btnSave.PerformClick()
+
+                ' A period still above the limit at To ends there.
+                counter.cmbEndTime.Text = Midnight.AddHours(6).ToString()
+                counter.cmdGO.PerformClick()
+                Assert.Equal("0 Day, 03:00:00", counter.lblExceed.Text)
+                Assert.Equal("50.00000%", counter.lblPercent.Text)
             End Sub)
         Assert.Equal({"Floor Life Counte ", "Stare Time,End Time,Percentage(%)",
                       Midnight.AddHours(1).ToString() & "," & Midnight.AddHours(3).ToString() & ",22.22222%",
