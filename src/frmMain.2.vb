@@ -62,11 +62,11 @@ Partial Public Class frmMain
                     sngyScale = picBox1.Height / sngRange
                     For i = 0 To Xlength - 1
                         TPointArray(i).X = i * sngxScale
-                        ' A value equal to the range lands at the top and zero lands at the
-                        ' bottom. For limits 50 and 0 and a height of 300, the scale is 6 and 20
-                        ' maps to (50 - 20) * 6 = 180.
-                        TPointArray(i).Y = (sngRange - eTemp(i)) * sngyScale
-                        Comtemp = (sngRange - eTemp(i)) * sngyScale
+                        ' The upper limit lands at the top and the lower limit at the bottom. For
+                        ' limits 50 and -10 and a height of 300, the scale is 5 and 20 maps to
+                        ' (60 - 30) * 5 = 150.
+                        TPointArray(i).Y = (sngRange - (eTemp(i) - Val(CobT2.Text))) * sngyScale
+                        Comtemp = (sngRange - (eTemp(i) - Val(CobT2.Text))) * sngyScale
                         aX = i * sngxScale
                     Next i
                     ' With more than 600 samples the whole array is already filled, so no padding
@@ -85,8 +85,8 @@ Partial Public Class frmMain
                     sngyScale = picBox1.Height / sngRange
                     For i = 0 To Xlength - 1
                         HPointArray(i).X = i * sngxScale
-                        HPointArray(i).Y = (sngRange - eHumi(i)) * sngyScale
-                        Comtemp = (sngRange - eHumi(i)) * sngyScale
+                        HPointArray(i).Y = (sngRange - (eHumi(i) - Val(cobH2.Text))) * sngyScale
+                        Comtemp = (sngRange - (eHumi(i) - Val(cobH2.Text))) * sngyScale
                         aX = i * sngxScale
                     Next i
                     If Xlength > 600 Then
@@ -110,8 +110,8 @@ Partial Public Class frmMain
                         ' to an Integer. For Xlength 1200 the step is 2, so point 300 reads
                         ' eTemp(600) and point 600 reads eTemp(1200). eTemp therefore needs an
                         ' index of Xlength.
-                        TPointArray(i).Y = (sngRange - eTemp(i * sngCompress)) * sngyScale
-                        Comtemp = (sngRange - eTemp(i * sngCompress)) * sngyScale
+                        TPointArray(i).Y = (sngRange - (eTemp(i * sngCompress) - Val(CobT2.Text))) * sngyScale
+                        Comtemp = (sngRange - (eTemp(i * sngCompress) - Val(CobT2.Text))) * sngyScale
                         aX = i * sngxScale
                     Next i
                     sngRange = Val(CobH1.Text) - Val(cobH2.Text)
@@ -119,8 +119,8 @@ Partial Public Class frmMain
                     For i = 0 To 600     'Xlength Just for compare curves
 
                         HPointArray(i).X = i * sngxScale
-                        HPointArray(i).Y = (sngRange - eHumi(i * sngCompress)) * sngyScale
-                        Comtemp = (sngRange - eHumi(i * sngCompress)) * sngyScale
+                        HPointArray(i).Y = (sngRange - (eHumi(i * sngCompress) - Val(cobH2.Text))) * sngyScale
+                        Comtemp = (sngRange - (eHumi(i * sngCompress) - Val(cobH2.Text))) * sngyScale
                         aX = i * sngxScale
                     Next i
                     Debug.Print(i)
@@ -146,13 +146,15 @@ Partial Public Class frmMain
                             Debug.Print(HHG)
                         Else
                             TPointArray(i).X = HHG
-                            TPointArray(i).Y = (sngRange - eTemp(i)) * sngyScale
-                            Comtemp = (sngRange - eTemp(i * sngCompress)) * sngyScale
+                            TPointArray(i).Y = (sngRange - (eTemp(i) - Val(CobT2.Text))) * sngyScale
+                            Comtemp = (sngRange - (eTemp(i) - Val(CobT2.Text))) * sngyScale
                             aX = HHG
                         End If
                     Next i
                     sngRange = Val(CobH1.Text) - Val(cobH2.Text)
                     sngyScale = picBox1.Height / sngRange
+                    aX = 0
+                    Comtemp = 0
                     For i = 0 To 600
 
                         trr = Format(eTime(i), "HH:mm:ss")
@@ -164,8 +166,8 @@ Partial Public Class frmMain
                             Debug.Print(HHG)
                         Else
                             HPointArray(i).X = HHG
-                            HPointArray(i).Y = (sngRange - eHumi(i)) * sngyScale
-                            Comtemp = (sngRange - eHumi(i * sngCompress)) * sngyScale
+                            HPointArray(i).Y = (sngRange - (eHumi(i) - Val(cobH2.Text))) * sngyScale
+                            Comtemp = (sngRange - (eHumi(i) - Val(cobH2.Text))) * sngyScale
                             aX = HHG
                         End If
                     Next i
@@ -208,11 +210,16 @@ Partial Public Class frmMain
             dashedT(1).Y = picBox1.Height
             gr.DrawLines(HgridLines, dashedT)
 
+            Dim OldImage As Image = picBox1.Image
             picBox1.Image = img
             picBox1.Refresh()
 
             'Clean up.
             gr.Dispose()
+            If OldImage IsNot Nothing Then OldImage.Dispose()
+            TgridLines.Dispose()
+            HgridLines.Dispose()
+            PlotLines.Dispose()
 
             IsPlotted = True
 
@@ -450,6 +457,8 @@ Partial Public Class frmMain
                     Next i
                     sngRange = Val(CobH1.Text) - Val(cobH2.Text)
                     sngyScale = picBox1.Height / sngRange
+                    aX = 0
+                    Comtemp = 0
                     For i = 0 To 600
 
                         trr = Format(eTime(i), "HH:mm:ss")
@@ -522,11 +531,16 @@ Partial Public Class frmMain
                     gr.DrawLines(TgridLines, dashedT)
                 End If
             End If
+            Dim OldImage As Image = picBox1.Image
             picBox1.Image = img
             picBox1.Refresh()
 
             'Clean up.
             gr.Dispose()
+            If OldImage IsNot Nothing Then OldImage.Dispose()
+            TgridLines.Dispose()
+            HgridLines.Dispose()
+            PlotLines.Dispose()
 
             Return True
     End Function

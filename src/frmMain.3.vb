@@ -155,6 +155,11 @@ Partial Public Class frmMain
       h = picBox1.ClientSize.Height
       bm = New Bitmap(w, h)
       g = Graphics.FromImage(bm)
+      g.Dispose()
+      bm.Dispose()
+      pen1.Dispose()
+      pen2.Dispose()
+      pen3.Dispose()
    End Sub
    Private Sub picBox1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picBox1.MouseMove
       If TraceOn = False Then Exit Sub
@@ -168,8 +173,10 @@ Partial Public Class frmMain
       tt.Active = True
       ' Maps the cursor x position onto the 600-sample range. The division is floating point and
       ' the Integer assignment rounds it. For example, with a width of 500 and X = 250, 0.5 × 600
-      ' gives sample 300.
+      ' gives sample 300. A drag past an edge stays on the first or last sample.
       n = (MarkerX / picBox1.Width) * 600
+      If n < 0 Then n = 0
+      If n > 599 Then n = 599
       lblTemp.Text = eTemp(n)
       lblHumi.Text = eHumi(n)
       lblTime.Text = eTime(n)
@@ -570,6 +577,9 @@ Partial Public Class frmMain
       cmland = 0
       Do While drData.Read
       Loop
+      drData.Close()
+      rsSetupA.Close()
+      cn1.Close()
 
    End Sub
    Private Sub DataBaseInit1()
@@ -583,6 +593,7 @@ Partial Public Class frmMain
       MdbFilename = Application.StartupPath & "\DrData2E.accdb"
       AccessConnection = "Provider = Microsoft.ACE.OLEDB.12.0; Data Source=" & MdbFilename & ";Jet OLEDB:DataBase Password=<password>"
       cn1 = New OleDb.OleDbConnection(AccessConnection)
+      cn1.Open()
       cmd = New OleDb.OleDbCommand("SELECT count(*) FROM DB", cn1)
       reader = cmd.ExecuteReader
       cmd = New OleDb.OleDbCommand("SELECT count(*) FROM Setup", cn1)
@@ -601,6 +612,7 @@ Partial Public Class frmMain
 
       cmland = reader(0)
       reader.Close()
+      cn1.Close()
       jetObj = New JRO.JetEngine()
       MdbFilename = Application.StartupPath & "\DrData2E.accdb"
       Try
@@ -609,16 +621,15 @@ Partial Public Class frmMain
             ' deleted and the side file is renamed back to the original name.
             jetObj.CompactDatabase("Provider=Microsoft.ACE.OLEDB.12.0;Data Source= '" & MdbFilename & "'" + ";Jet OLEDB:Database Password=<password>",
             "Provider=Microsoft.ACE.OLEDB.12.0;Data Source='" & MdbFilename.Replace(".accdb", "1.accdb") & "';Jet OLEDB:Engine Type=5;Jet OLEDB:Database Password=<password>")
-            ' Kill and RenameFile take bare file names, so they resolve against the current
-            ' working directory, not StartupPath.
-            Kill("DrData2E.accdb")
+            Kill(MdbFilename)
          Else
             MsgBox("Please makesure database file name correct.")
          End If
       Catch
          MsgBox("The DataBase Drdata1E can not open.")
+         Exit Sub
       End Try
-      ' Runs after the Try block even when compaction failed.
-      My.Computer.FileSystem.RenameFile("DrData2E1.accdb", "DrData2E.accdb")
+      ' Runs only when compaction did not fail, so the original file is kept otherwise.
+      My.Computer.FileSystem.RenameFile(MdbFilename.Replace(".accdb", "1.accdb"), "DrData2E.accdb")
    End Sub
 End Class

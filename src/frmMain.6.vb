@@ -63,7 +63,8 @@ Partial Public Class frmMain
             stmp = sr.ReadLine
 
             ' Search the line  Interval= xx min.
-            startindex = stmp.IndexOf("=")
+            ' InStr takes the end of the file as a line without "=".
+            startindex = InStr(stmp, "=") - 1
 
             If startindex = -1 Then Exit Do
 
@@ -93,7 +94,7 @@ Partial Public Class frmMain
             If EuropeType Then T0 = EuropeFormat(T0)
             Temperature = T0
 
-            dtDispBuf.Rows.Add(CSng(MultiData(0)), CSng(MultiData(1)), CDate(MultiData(2)))
+            dtDispBuf.Rows.Add(Humity, Temperature, CDate(MultiData(2)))
             Debug.Print(dtDispBuf.Rows.Count)
 
             stmp = sr.ReadLine
@@ -154,7 +155,7 @@ Partial Public Class frmMain
             Temperature = T0
 
             ' Time is field 4 here, the fifth name in the header.
-            dtDispBuf.Rows.Add(CSng(MultiData(0)), CSng(MultiData(1)), CDate(MultiData(4)))
+            dtDispBuf.Rows.Add(Humity, Temperature, CDate(MultiData(4)))
             Debug.Print(dtDispBuf.Rows.Count)
 
             stmp = sr.ReadLine
@@ -222,7 +223,7 @@ Partial Public Class frmMain
         sfd.Filter = "Quellion File|*.rec|Excel File|*.CSV"
         sfd.Title = "Save an Record File"
         sfd.FileName = Format(Now, "yyMMddHHmmss")
-        sfd.ShowDialog()
+        If sfd.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
 
         If sfd.FileName = "" Then Exit Sub
 

@@ -45,6 +45,30 @@ Public Class MainWindowTests
                 Assert.Equal(2, Main.dtDispBuf.Rows.Count)
                 Assert.Equal(Afternoon.AddMinutes(1), CDate(Main.dtDispBuf.Rows(1)("aTime")))
                 Assert.Equal(41.5, CDbl(Main.dtDispBuf.Rows(1)("Humi")))
+
+                ' The daily file of a day without readings holds the header alone.
+                OpenFile(RecFile("empty.rec", HumiTempTime, 0))
+                Assert.Equal(0, Main.dtDispBuf.Rows.Count)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub OpenFileReadsTheFilesWrittenWithTheEuropeanNumberSetting()
+        NewStart(Nothing)
+        Dim european As String = Path.Combine(Folder, "europe.rec")
+        Run(Sub()
+                Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+                Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                Try
+                    For Each header As String In {HumiTempTime, "***Humidity,Temperature,Humidity2,Temperature2,TIME***"}
+                        File.WriteAllLines(european, {header, "Interval=5 minute", "40.5;20.5;" & If(header = HumiTempTime, "", "0.0;0.0;") & "2026.12.14 13:00:00"})
+                        OpenFile(european)
+                        Assert.Equal(40.5, CDbl(Main.dtDispBuf.Rows(0)("Humi")), 3)
+                        Assert.Equal(20.5, CDbl(Main.dtDispBuf.Rows(0)("Temp")), 3)
+                    Next
+                Finally
+                    Threading.Thread.CurrentThread.CurrentCulture = culture
+                End Try
             End Sub)
     End Sub
 
@@ -162,6 +186,14 @@ Public Class MainWindowTests
                 Pointer(Main.picBox1, 10, -10)
                 Windows.Forms.Application.DoEvents()
                 Assert.Equal("43.5", Main.lblHumi.Text)
+
+                ' Dragged past the chart's left edge, the trace stays on the first reading.
+                Main.Button6.PerformClick()
+                Pointer(Main.picBox1, 10, 100)
+                Xdotool("mousedown 1")
+                Pointer(Main.picBox1, -30, 100)
+                Xdotool("mouseup 1")
+                WaitFor(Function() Main.lblHumi.Text = "40.5")
             End Sub)
     End Sub
 
