@@ -41,10 +41,9 @@ Partial Public Class frmMain
 		' The compacted copy goes to DrData1E1.accdb with the same password, so the usual
 		' connection string still opens it after the swap.
 		dbEngine.CompactDatabase("Provider=Microsoft.ACE.OLEDB.12.0;Data Source= '" + DBfileName + "';Jet OLEDB:Database Password=DB_PASSWORD", "Provider=Microsoft.ACE.OLEDB.12.0;Data Source='" + DBfileNameTemp + "';Jet OLEDB:Engine Type=5;Jet OLEDB:Database Password=DB_PASSWORD")
-		' These bare file names resolve against the working directory, which must be the startup
-		' folder for the swap to replace the same file.
-		Kill("DrData1E.accdb")
-		My.Computer.FileSystem.RenameFile("DrData1E1.accdb", "DrData1E.accdb")
+		' The compacted copy then takes the original's place in the startup folder.
+		Kill(DBfileName)
+		My.Computer.FileSystem.RenameFile(DBfileNameTemp, "DrData1E.accdb")
 
 		' aDate is matched as text, so it must hold the same yyyy-MM-dd form as nowyear.
 		SQLstring = "SELECT * FROM DB WHERE aDate= '" + nowyear + "'"
@@ -202,10 +201,13 @@ Partial Public Class frmMain
 		sqlDataAdapter = New OleDbDataAdapter(sqlstring, sqlConnection1)
 		sqlDataAdapter.Fill(sqlDataSet)
 
-		Debug.Print(sqlDataSet.Tables(0).Rows(nRecordCount).Item(0))
-		Debug.Print(sqlDataSet.Tables(0).Rows(nRecordCount).Item(1))
-		Debug.Print(sqlDataSet.Tables(0).Rows(nRecordCount).Item(2))
-		Debug.Print(sqlDataSet.Tables(0).Rows(nRecordCount).Item(3))
+		' The inserts went to DrData1E.accdb, so this file may give no new row.
+		If nRecordCount < sqlDataSet.Tables(0).Rows.Count Then
+			Debug.Print(sqlDataSet.Tables(0).Rows(nRecordCount).Item(0))
+			Debug.Print(sqlDataSet.Tables(0).Rows(nRecordCount).Item(1))
+			Debug.Print(sqlDataSet.Tables(0).Rows(nRecordCount).Item(2))
+			Debug.Print(sqlDataSet.Tables(0).Rows(nRecordCount).Item(3))
+		End If
 
 		EditDB("DELETE FROM DB where Name= '" & USname & "'")
 
@@ -301,11 +303,12 @@ Partial Public Class frmMain
 		' A new connection is opened and closed on each call, so no connection outlives one
 		' statement.
 		sqlConnection1.Open()
-		sqlCommand1 = New OleDbCommand(MySQL, sqlConnection1)
-		sqlCommand1.ExecuteReader()
-
-
-		sqlConnection1.Close()
+		Try
+			sqlCommand1 = New OleDbCommand(MySQL, sqlConnection1)
+			sqlCommand1.ExecuteReader()
+		Finally
+			sqlConnection1.Close()
+		End Try
 	End Sub
 
 	Private Sub CreateaBat()
@@ -542,9 +545,11 @@ Partial Public Class frmMain
 		If Me.MSComm1.IsOpen Then Me.MSComm1.Close()
 		For intId = 0 To 20
 			If Me.MSComm1.IsOpen Then Me.MSComm1.Close()
-			' An empty slot sends the scan back to the first listed port, so scanning keeps
-			' cycling through the found ports.
-			If ComPortList(intId) = Nothing Then intId = 0
+			' An empty slot means no listed port answered, so link mode does not start.
+			If ComPortList(intId) = Nothing Then
+				MsgBox("No Found CP03U Device.")
+				Exit Sub
+			End If
 
 			Me.MSComm1.PortName = ComPortList(intId)
 			Me.MSComm1.BaudRate = 115200
@@ -619,9 +624,10 @@ Partial Public Class frmMain
 			End If
 		End If
 
-		' Rounds the shown value to one decimal before storing it as a Single.
+		' Rounds the shown values to one decimal before storing them as Singles, the temperature
+		' in °C whatever the unit shown, as every other reading is stored.
 		LastHumi = Format(CSng(lblHumi.Text), "0.0")
-		LastTemp = Format(CSng(lblTemp.Text), "0.0")
+		LastTemp = Format(IIf(lblT10.Text = "˚C", CSng(lblTemp.Text), (CSng(lblTemp.Text) - 32) / 1.8), "0.0")
 
 	End Sub
 

@@ -91,13 +91,13 @@ CP03:
 		xT = xDATA(2) * 256 + xDATA(3)
 		xT = xT / 10
 		xH = xDATA(5) * 256 + xDATA(6)
-		' When bit 0 of byte 7 is set, the raw value becomes 65536 minus itself. For example,
-		' 65436 becomes 100, which is 10.0.
-		If (xDATA(7) And 1) = 1 Then xH = 65535 - xH + 1
+		' When bit 0 of byte 7 is set, the raw value is below zero, 65536 less than itself. For
+		' example, 65436 becomes -100, which is -10.0.
+		If (xDATA(7) And 1) = 1 Then xH = -(65535 - xH + 1)
 		xH = xH / 10
 		
-		' Out-of-range readings leave the last values unchanged. In this path txtReceive is also
-		' kept.
+		' Out-of-range readings leave the last values unchanged, and the frame is still consumed.
+		txtReceive = ""
 		If xT > 100 Or xT < 0 Then
 			Exit Sub
 		End If
@@ -127,7 +127,7 @@ CP03:
 CP02:
 		' 22 hex characters are 11 bytes. The checksum is the low byte of bytes 0 to 7, compared
 		' with byte 8.
-		T = Mid(txtReceive, CX, 22)
+		T = Mid(ss, CX, 22)
 		ss0 = T
 		C1 = 0
 		ss = "0123456789ABCDEF"
@@ -154,7 +154,7 @@ CP02:
 		xT = xDATA(2) * 256 + xDATA(3)
 		xT = xT / 10
 		xH = xDATA(5) * 256 + xDATA(6)
-		If (xDATA(7) And 1) = 1 Then xH = 65535 - xH + 1
+		If (xDATA(7) And 1) = 1 Then xH = -(65535 - xH + 1)
 		
 		xH = xH / 10
 		' Here the buffer is cleared before the range check, so a rejected short frame is still
@@ -173,11 +173,10 @@ CP02:
 		If TempType = "C" Then
 			lblTemp.Text = VB.Format(xH, "0.0")
 		Else
-			xH = (xH * 9 / 5 + 32)
-			lblTemp.Text = VB.Format(xH, "0.0")
+			lblTemp.Text = VB.Format(xH * 9 / 5 + 32, "0.0")
 		End If
-		' The stored values are rounded to one decimal. LastTemp holds the converted value when
-		' the unit is not C.
+		' The stored values are rounded to one decimal. LastTemp stays in °C whatever the unit
+		' shown, as in the long frame.
 		LastHumi = VB.Format(xT, "0.0")
 		LastTemp = VB.Format(xH, "0.0")
 		
@@ -186,7 +185,7 @@ CP02:
 	
 	Private Sub IntervalT_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
 		If e.KeyChar < "0" Or e.KeyChar > "9' then" Then
-			e = Nothing
+			e.Handled = True
 			sender = Nothing
 		Else
 		End If
@@ -210,7 +209,7 @@ CP02:
 		lblTN.Text = lblT10.Text
 		
 		If eManual Then
-			eManualCounter = eManualCounter - eManualCounter
+			eManualCounter = eManualCounter - 1
 			If eManualCounter <= 0 Then eManual = False
 		End If
 		

@@ -16,6 +16,13 @@ Public Class LinkModeTests
                     Assert.Equal("/dev/ttyUSB0", Main.MSComm1.PortName)
                     WaitFor(Function() Main.dtDispBuf.Select("Humi = 50").Length > 0)
                     WaitFor(Function() Main.lblTime1.Text = Format(CDate(Main.dtDispBuf.Rows(0)("aTime")), "HH:mm:ss"))
+                    ' A zoom keeps its manual mode over the next ticks, so a second press zooms further.
+                    WaitFor(Function() Main.dtDispBuf.Rows.Count >= 4)
+                    Main.Button1.PerformClick()
+                    Dim shownTime As String = Main.lblTime.Text
+                    WaitFor(Function() Main.lblTime.Text <> shownTime)
+                    Main.Button1.PerformClick()
+                    Assert.Equal(50, Main.HScrollBar1.LargeChange)
                     Answers.Enqueue("Yes")
                     Answers.Enqueue(saved)
                     Main.BtnStop.PerformClick()
@@ -47,14 +54,29 @@ Public Class LinkModeTests
     Public Sub TheLiveReadingShowsATemperatureBelowZeroInDegreesCAndF()
         NewStart(SecondsIni)
         Using New LoggerStandIn("0250", "40.0,-25.0")
+            Dim files As Integer = Directory.GetFiles(Folder).Length
             Run(Sub()
                     StartLinkMode()
                     WaitFor(Function() Main.lblTemp.Text = "-25")
                     Assert.Equal("40", Main.lblHumi.Text)
                     Main.Button3.PerformClick()
                     WaitFor(Function() Main.lblTemp.Text = "-13")
+                    ' Shown in degrees F, logged in degrees C as every other reading.
+                    Dim logged As Integer = Main.dtDispBuf.Rows.Count
+                    WaitFor(Function() Main.dtDispBuf.Rows.Count > logged)
+                    Assert.Equal(-25.0, CDbl(Main.dtDispBuf.Rows(logged)("Temp")))
+                    Answers.Enqueue("Yes")
+                    Answers.Enqueue("Cancel")
                     Main.BtnStop.PerformClick()
                 End Sub)
+            Assert.Equal(files, Directory.GetFiles(Folder).Length)
         End Using
+
+        ' Without a logger, Start says so and leaves link mode off.
+        Run(Sub()
+                StartLinkMode()
+                Assert.True(Main.btnStart.Enabled)
+            End Sub)
+        Assert.Equal("No Found CP03U Device.", Messages.Last())
     End Sub
 End Class

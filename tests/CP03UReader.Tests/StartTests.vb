@@ -6,6 +6,8 @@ Public Class StartTests
     Public Sub LoadKeepsTodaysReadingsAndWritesTheDefaults()
         NewStart(Nothing, {45.5, 21.5, Now.AddMinutes(-5), Format(Now, "yyyy-MM-dd")},
                  {50.0, 22.0, Now.AddDays(-40), Format(Now.AddDays(-40), "yyyy-MM-dd")})
+        ' Started from another folder: the database and Humidity.ini stay beside the program.
+        Environment.CurrentDirectory = Path.GetTempPath()
         Run(Sub()
                 Main.Show()
                 Assert.Equal(1, Main.dtDispBuf.Rows.Count)
