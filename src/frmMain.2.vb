@@ -333,7 +333,7 @@ Partial Public Class frmMain
             Dim trr As Date
 
             ' PlotMode 1 to 3 select cases 0 to 2. PlotMode 4 matches no case, so both arrays keep
-            ' only their zeroed points.
+            ' only their zeroed points. Temperatures, kept in °C, are drawn in the unit shown.
             Select Case PlotMode - 1
                 'Draw Temp/Humi curve
                 Case 0
@@ -346,8 +346,8 @@ Partial Public Class frmMain
                         ' The lower limit CobT2 sits at the bottom and CobT1 at the top. For
                         ' limits 50 and -10 and a height of 300, the scale is 5 and 20 maps to 300
                         ' - 30 * 5 = 150.
-                        TPointArray(i).Y = picBox1.Height - (eTemp(i) - Val(CobT2.Text)) * sngyScale
-                        Comtemp = picBox1.Height - (eTemp(i) - Val(CobT2.Text)) * sngyScale
+                        TPointArray(i).Y = picBox1.Height - (TransTemp(eTemp(i)) - Val(CobT2.Text)) * sngyScale
+                        Comtemp = picBox1.Height - (TransTemp(eTemp(i)) - Val(CobT2.Text)) * sngyScale
                         aX = i * sngxScale
                     Next i
                     If Xlength > 600 Then
@@ -386,8 +386,8 @@ Partial Public Class frmMain
                         sngyScale = picBox1.Height / sngRange
                         For i = 0 To Xlength - 1
                             TPointArray(i).X = i * sngxScale
-                            TPointArray(i).Y = picBox1.Height - (eTemp(i) - Val(CobT2.Text)) * sngyScale
-                            Comtemp = picBox1.Height - (eTemp(i) - Val(CobT2.Text)) * sngyScale
+                            TPointArray(i).Y = picBox1.Height - (TransTemp(eTemp(i)) - Val(CobT2.Text)) * sngyScale
+                            Comtemp = picBox1.Height - (TransTemp(eTemp(i)) - Val(CobT2.Text)) * sngyScale
                             aX = i * sngxScale
                         Next i
                         For i = Xlength To 600
@@ -415,8 +415,8 @@ Partial Public Class frmMain
                         For i = 0 To 600     'Xlength Just for compare curves
 
                             TPointArray(i).X = i * sngxScale
-                            TPointArray(i).Y = picBox1.Height - (eTemp(i) - Val(CobT2.Text)) * sngyScale
-                            Comtemp = picBox1.Height - (eTemp(i) - Val(CobT2.Text)) * sngyScale
+                            TPointArray(i).Y = picBox1.Height - (TransTemp(eTemp(i)) - Val(CobT2.Text)) * sngyScale
+                            Comtemp = picBox1.Height - (TransTemp(eTemp(i)) - Val(CobT2.Text)) * sngyScale
                             aX = i * sngxScale
                         Next i
                         sngRange = Val(CobH1.Text) - Val(cobH2.Text)
@@ -450,8 +450,8 @@ Partial Public Class frmMain
                             Debug.Print(HHG)
                         Else
                             TPointArray(i).X = HHG
-                            TPointArray(i).Y = picBox1.Height - (eTemp(i) - Val(CobT2.Text)) * sngyScale
-                            Comtemp = picBox1.Height - (eTemp(i) - Val(CobT2.Text)) * sngyScale
+                            TPointArray(i).Y = picBox1.Height - (TransTemp(eTemp(i)) - Val(CobT2.Text)) * sngyScale
+                            Comtemp = picBox1.Height - (TransTemp(eTemp(i)) - Val(CobT2.Text)) * sngyScale
                             aX = HHG
                         End If
                     Next i

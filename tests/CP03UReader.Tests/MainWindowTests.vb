@@ -180,6 +180,9 @@ Public Class MainWindowTests
                 Pointer(Main.picBox1, x, 200)
                 Pointer(Main.picBox1, x, -10)
                 WaitFor(Function() Main.lblTemp.Text = "74.3")
+                ' The curve is drawn in the unit shown: 22.5 degrees C at 72.5 on the scale of 0 to 180.
+                Dim y As Integer = Main.picBox1.Height - 72.5 * Main.picBox1.Height / 180
+                Assert.Equal(Color.Red.ToArgb(), CType(Main.picBox1.Image, Bitmap).GetPixel(Main.picBox1.Width \ 2 + 10, y).ToArgb())
                 Main.Button6.PerformClick()
                 Assert.Equal(Color.LightGray, Main.Button6.BackColor)
                 Pointer(Main.picBox1, 10, 100)
