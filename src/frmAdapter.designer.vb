@@ -39,8 +39,8 @@ Partial Class frmAdapter
         Me.Label1 = New System.Windows.Forms.Label
         Me.GroupBox2 = New System.Windows.Forms.GroupBox
         Me.cmdSetup = New System.Windows.Forms.Button
-        Me.chkEarse = New System.Windows.Forms.CheckBox
-        Me.chkPowerEarse = New System.Windows.Forms.CheckBox
+        Me.chkErase = New System.Windows.Forms.CheckBox
+        Me.chkPowerErase = New System.Windows.Forms.CheckBox
         Me.chklogger = New System.Windows.Forms.CheckBox
         Me.optF = New System.Windows.Forms.RadioButton
         Me.optC = New System.Windows.Forms.RadioButton
@@ -218,8 +218,8 @@ Partial Class frmAdapter
         '
         Me.GroupBox2.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
         Me.GroupBox2.Controls.Add(Me.cmdSetup)
-        Me.GroupBox2.Controls.Add(Me.chkEarse)
-        Me.GroupBox2.Controls.Add(Me.chkPowerEarse)
+        Me.GroupBox2.Controls.Add(Me.chkErase)
+        Me.GroupBox2.Controls.Add(Me.chkPowerErase)
         Me.GroupBox2.Controls.Add(Me.chklogger)
         Me.GroupBox2.Controls.Add(Me.optF)
         Me.GroupBox2.Controls.Add(Me.optC)
@@ -248,29 +248,29 @@ Partial Class frmAdapter
         Me.cmdSetup.Text = "Setup"
         Me.cmdSetup.UseVisualStyleBackColor = False
         '
-        'chkEarse
+        'chkErase
         '
-        Me.chkEarse.AutoSize = True
-        Me.chkEarse.Checked = True
-        Me.chkEarse.CheckState = System.Windows.Forms.CheckState.Checked
-        Me.chkEarse.Font = New System.Drawing.Font("Arial", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.chkEarse.Location = New System.Drawing.Point(31, 81)
-        Me.chkEarse.Name = "chkEarse"
-        Me.chkEarse.Size = New System.Drawing.Size(148, 26)
-        Me.chkEarse.TabIndex = 23
-        Me.chkEarse.Text = "Erase All Data"
-        Me.chkEarse.UseVisualStyleBackColor = True
+        Me.chkErase.AutoSize = True
+        Me.chkErase.Checked = True
+        Me.chkErase.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.chkErase.Font = New System.Drawing.Font("Arial", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.chkErase.Location = New System.Drawing.Point(31, 81)
+        Me.chkErase.Name = "chkErase"
+        Me.chkErase.Size = New System.Drawing.Size(148, 26)
+        Me.chkErase.TabIndex = 23
+        Me.chkErase.Text = "Erase All Data"
+        Me.chkErase.UseVisualStyleBackColor = True
         '
-        'chkPowerEarse
+        'chkPowerErase
         '
-        Me.chkPowerEarse.AutoSize = True
-        Me.chkPowerEarse.Font = New System.Drawing.Font("Arial", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.chkPowerEarse.Location = New System.Drawing.Point(31, 144)
-        Me.chkPowerEarse.Name = "chkPowerEarse"
-        Me.chkPowerEarse.Size = New System.Drawing.Size(284, 26)
-        Me.chkPowerEarse.TabIndex = 22
-        Me.chkPowerEarse.Text = "Replace the battery Clear data"
-        Me.chkPowerEarse.UseVisualStyleBackColor = True
+        Me.chkPowerErase.AutoSize = True
+        Me.chkPowerErase.Font = New System.Drawing.Font("Arial", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.chkPowerErase.Location = New System.Drawing.Point(31, 144)
+        Me.chkPowerErase.Name = "chkPowerErase"
+        Me.chkPowerErase.Size = New System.Drawing.Size(284, 26)
+        Me.chkPowerErase.TabIndex = 22
+        Me.chkPowerErase.Text = "Replace the battery Clear data"
+        Me.chkPowerErase.UseVisualStyleBackColor = True
         '
         'chklogger
         '
@@ -431,8 +431,8 @@ Partial Class frmAdapter
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
     Friend WithEvents cmdSetup As System.Windows.Forms.Button
-    Friend WithEvents chkEarse As System.Windows.Forms.CheckBox
-    Friend WithEvents chkPowerEarse As System.Windows.Forms.CheckBox
+    Friend WithEvents chkErase As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPowerErase As System.Windows.Forms.CheckBox
     Friend WithEvents chklogger As System.Windows.Forms.CheckBox
     Friend WithEvents optF As System.Windows.Forms.RadioButton
     Friend WithEvents optC As System.Windows.Forms.RadioButton

@@ -12,7 +12,7 @@ Public Class frmAdapter
     Dim CP03_WDTC As String
     Dim CP03_TempMode As String
     Dim CP03_EERecord As String
-    Dim CP03_PowerEarse As String
+    Dim CP03_PowerErase As String
     Dim CP03_HCorrect As String
     Dim CP03_TCorrect As String
     Dim CP03Model As String
@@ -90,7 +90,7 @@ NextFind:
         CP03_WDTC = Mid(txtReceive, 3, 2)
         CP03_TempMode = Mid(txtReceive, 5, 2)
         CP03_EERecord = Mid(txtReceive, 7, 2)
-        CP03_PowerEarse = Mid(txtReceive, 9, 2)
+        CP03_PowerErase = Mid(txtReceive, 9, 2)
         CP03_HCorrect = Mid(txtReceive, 11, 4)
         CP03_TCorrect = Mid(txtReceive, 15, 4)
         tmpstring = Microsoft.VisualBasic.Left(txtReceive, 2)
@@ -207,32 +207,32 @@ NextFind:
     ''' Rewrites the whole 1A block byte by byte after E21A. WDTC and both corrections are not
     ''' edited here, so they are written back exactly as read at load.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSetup.Click
+    Private Sub cmdSetup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSetup.Click
         cmdSetup.Enabled = False
         Timer2.Enabled = False
-        Dim tmpstr, Interal, mode, LogOn, PowerEarse As String
+        Dim tmpstr, IntervalCode, mode, LogOn, PowerErase As String
 
         If InStr(CP03Model, "SHT31") <> 0 Then
             tmpstr = cob1.Text
             ' Pads to two digits, so "5" becomes "05".
             If Len(tmpstr) = 1 Then
-                Interal = "0" & tmpstr
+                IntervalCode = "0" & tmpstr
             Else
-                Interal = tmpstr
+                IntervalCode = tmpstr
             End If
         Else
             Select Case cob1.Text
                 Case "3"
-                    Interal = "04"
+                    IntervalCode = "04"
                 Case "6"
-                    Interal = "08"
+                    IntervalCode = "08"
                 Case "9"
-                    Interal = "0C"
+                    IntervalCode = "0C"
                 Case "12"
-                    Interal = "10"
+                    IntervalCode = "10"
                 ' Text not in the list falls back to "04".
                 Case Else
-                    Interal = "04"
+                    IntervalCode = "04"
             End Select
         End If
         If optC.Checked = True Then
@@ -245,10 +245,10 @@ NextFind:
         Else
             LogOn = "01"
         End If
-        If chkPowerEarse.Checked = False Then
-            PowerEarse = "00"
+        If chkPowerErase.Checked = False Then
+            PowerErase = "00"
         Else
-            PowerEarse = "01"
+            PowerErase = "01"
         End If
 
 
@@ -257,7 +257,7 @@ NextFind:
         ' A failed write stops the sequence, and the bytes already written stay written.
         If frmMain.Send2Com(tmpstr, 2, vbCrLf) = False Then GoTo Errorhand
 
-        tmpstr = "!!W21A00" & Interal & vbCr
+        tmpstr = "!!W21A00" & IntervalCode & vbCr
         If frmMain.Send2Com(tmpstr, 2, vbCrLf) = False Then GoTo Errorhand
 
         tmpstr = "!!W21A01" & CP03_WDTC & vbCr
@@ -270,7 +270,7 @@ NextFind:
         tmpstr = "!!W21A03" & LogOn & vbCr
         If frmMain.Send2Com(tmpstr, 2, vbCrLf) = False Then GoTo Errorhand
 
-        tmpstr = "!!W21A04" & PowerEarse & vbCr
+        tmpstr = "!!W21A04" & PowerErase & vbCr
         If frmMain.Send2Com(tmpstr, 2, vbCrLf) = False Then GoTo Errorhand
 
 
@@ -287,10 +287,10 @@ NextFind:
         tmpstr = "!!W21A08" & Microsoft.VisualBasic.Right(CP03_TCorrect, 2) & vbCr
         If frmMain.Send2Com(tmpstr, 2, vbCrLf) = False Then GoTo Errorhand
         ' The chart is cleared before the device memory is reset.
-        If chkEarse.Checked Then
+        If chkErase.Checked Then
             frmMain.dtDispBuf.Clear()
             frmMain.HScrollBar1.LargeChange = 100
-            frmMain.HScorllChange()
+            frmMain.HScrollChange()
             frmMain.Xlength = 600
             frmMain.PlotMode = 1
             frmMain.PlotData1()
@@ -331,9 +331,9 @@ Errorhand:
     ''' Downloads all stored records, rebuilds their timestamps, optionally saves them to a file and
     ''' charts them.
     ''' </summary>
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReadEEP.Click
+    Private Sub ReadEEP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReadEEP.Click
         Dim tmpstr As String
-        Dim AdaterDATAs(23) As String
+        Dim AdapterDatas(23) As String
         Dim Tempdata As Single
         Dim CP03EEP As String = ""
         Dim HumiData As Single
@@ -590,7 +590,7 @@ Errorhand:
 
 
         frmMain.HScrollBar1.LargeChange = 100
-        frmMain.HScorllChange()
+        frmMain.HScrollChange()
         frmMain.Xlength = 600
         frmMain.PlotMode = 1
         frmMain.PlotData1()
@@ -641,7 +641,7 @@ Errorhand:
         cmdSetup.Enabled = True
     End Sub
 
-    Private Sub chkEarse_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkEarse.CheckedChanged
+    Private Sub chkErase_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkErase.CheckedChanged
         cmdSetup.Enabled = True
     End Sub
 End Class

@@ -15,7 +15,7 @@ Public Class frmLimitCounter
     ''' <summary>
     ''' Builds the time pickers from the loaded readings and sets up the result grid.
     ''' </summary>
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmLimitCounter_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim iFL As Long
         Dim i As Long
         Dim iDspBuf As Long

@@ -51,7 +51,7 @@ Partial Class frmMain
     Friend WithEvents CobT1 As System.Windows.Forms.ComboBox
     Friend WithEvents btnStart As System.Windows.Forms.Button
     Friend WithEvents BtnStop As System.Windows.Forms.Button
-    Friend WithEvents BunFloor As System.Windows.Forms.Button
+    Friend WithEvents btnFloor As System.Windows.Forms.Button
     Friend WithEvents MSComm1 As System.IO.Ports.SerialPort
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Timer1 As System.Windows.Forms.Timer

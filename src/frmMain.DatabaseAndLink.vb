@@ -350,7 +350,7 @@ Partial Public Class frmMain
 				End If
 
 		End Select
-		HScorllChange()
+		HScrollChange()
 		PlotData1()
 		LabelDateTime()
 	End Sub
@@ -377,7 +377,7 @@ Partial Public Class frmMain
 			HScrollBar1.LargeChange = aaa
 		End If
 
-		HScorllChange()
+		HScrollChange()
 		PlotData1()
 		LabelDateTime()
 	End Sub
@@ -393,7 +393,7 @@ Partial Public Class frmMain
 					dtDispBuf.Rows.Clear()
 					HScrollBar1.Value = 0
 					HScrollBar1.LargeChange = 100
-					HScorllChange()
+					HScrollChange()
 				Else
 					dtDispBuf.Rows.Clear()
 					aaa = HScrollBar1.Value
@@ -401,7 +401,7 @@ Partial Public Class frmMain
 					aaa -= 10
 					If aaa < 0 Then aaa = 0
 					HScrollBar1.Value = aaa
-					HScorllChange()
+					HScrollChange()
 
 				End If
 
@@ -411,7 +411,7 @@ Partial Public Class frmMain
 			Case 2
 
 		End Select
-		HScorllChange()
+		HScrollChange()
 		Timer2.Enabled = False
 		PlotData1()
 		LabelDateTime()
@@ -429,7 +429,7 @@ Partial Public Class frmMain
 					dtDispBuf.Rows.Clear()
 					HScrollBar1.Value = 0
 					HScrollBar1.LargeChange = 100
-					HScorllChange()
+					HScrollChange()
 				Else
 					dtDispBuf.Rows.Clear()
 					aaa = HScrollBar1.Value
@@ -437,13 +437,13 @@ Partial Public Class frmMain
 					aaa += 10
 					If aaa > 90 Then aaa = 90
 					HScrollBar1.Value = aaa
-					HScorllChange()
+					HScrollChange()
 				End If
 			Case 1
 
 			Case 2
 		End Select
-		HScorllChange()
+		HScrollChange()
 		Timer2.Enabled = False
 		PlotData1()
 		LabelDateTime()

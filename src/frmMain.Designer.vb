@@ -64,7 +64,7 @@ Partial Class frmMain
         Me.CobT1 = New System.Windows.Forms.ComboBox
         Me.btnStart = New System.Windows.Forms.Button
         Me.BtnStop = New System.Windows.Forms.Button
-        Me.BunFloor = New System.Windows.Forms.Button
+        Me.btnFloor = New System.Windows.Forms.Button
         Me.MSComm1 = New System.IO.Ports.SerialPort(Me.components)
         Me.Label2 = New System.Windows.Forms.Label
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
@@ -675,17 +675,17 @@ Partial Class frmMain
         Me.BtnStop.TabIndex = 87
         Me.BtnStop.UseVisualStyleBackColor = True
         '
-        'BunFloor
+        'btnFloor
         '
-        Me.BunFloor.AccessibleName = "Floor Life Counter"
-        Me.BunFloor.Image = CType(resources.GetObject("BunFloor.Image"), System.Drawing.Image)
-        Me.BunFloor.Location = New System.Drawing.Point(420, 62)
-        Me.BunFloor.Name = "BunFloor"
-        Me.BunFloor.Size = New System.Drawing.Size(47, 43)
-        Me.BunFloor.TabIndex = 88
-        Me.BunFloor.Tag = "Floor Life Counter"
-        Me.BunFloor.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.BunFloor.UseVisualStyleBackColor = True
+        Me.btnFloor.AccessibleName = "Floor Life Counter"
+        Me.btnFloor.Image = CType(resources.GetObject("btnFloor.Image"), System.Drawing.Image)
+        Me.btnFloor.Location = New System.Drawing.Point(420, 62)
+        Me.btnFloor.Name = "btnFloor"
+        Me.btnFloor.Size = New System.Drawing.Size(47, 43)
+        Me.btnFloor.TabIndex = 88
+        Me.btnFloor.Tag = "Floor Life Counter"
+        Me.btnFloor.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.btnFloor.UseVisualStyleBackColor = True
         '
         'MSComm1
         '
@@ -852,7 +852,7 @@ Partial Class frmMain
         Me.Controls.Add(Me.lblTN)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.Label2)
-        Me.Controls.Add(Me.BunFloor)
+        Me.Controls.Add(Me.btnFloor)
         Me.Controls.Add(Me.BtnStop)
         Me.Controls.Add(Me.btnStart)
         Me.Controls.Add(Me.CobT1)

@@ -13,7 +13,7 @@ Partial Public Class frmMain
         Dim Dpoint As String
         Dim stmp As String
 
-        Dim Humity, Temperature As Single
+        Dim Humidity, Temperature As Single
         Dim startindex As Integer
         Dim fd As OpenFileDialog = New OpenFileDialog()
 
@@ -89,12 +89,12 @@ Partial Public Class frmMain
             If T0 = "" Then Exit Do  '小于长度的数据
 
             If EuropeType Then T0 = EuropeFormat(T0)
-            Humity = T0
+            Humidity = T0
             T0 = MultiData(1)
             If EuropeType Then T0 = EuropeFormat(T0)
             Temperature = T0
 
-            dtDispBuf.Rows.Add(Humity, Temperature, CDate(MultiData(2)))
+            dtDispBuf.Rows.Add(Humidity, Temperature, CDate(MultiData(2)))
             Debug.Print(dtDispBuf.Rows.Count)
 
             stmp = sr.ReadLine
@@ -106,7 +106,7 @@ Partial Public Class frmMain
 
 
         HScrollBar1.LargeChange = 100
-        Call HScorllChange()
+        Call HScrollChange()
 
         Xlength = 600
         PlotMode = 1
@@ -149,13 +149,13 @@ Partial Public Class frmMain
             If T0 = "" Then Exit Do  '小于长度的数据
 
             If EuropeType Then T0 = EuropeFormat(T0)
-            Humity = T0
+            Humidity = T0
             T0 = MultiData(1)
             If EuropeType Then T0 = EuropeFormat(T0)
             Temperature = T0
 
             ' Time is field 4 here, the fifth name in the header.
-            dtDispBuf.Rows.Add(Humity, Temperature, CDate(MultiData(4)))
+            dtDispBuf.Rows.Add(Humidity, Temperature, CDate(MultiData(4)))
             Debug.Print(dtDispBuf.Rows.Count)
 
             stmp = sr.ReadLine
@@ -167,7 +167,7 @@ Partial Public Class frmMain
 
 
         HScrollBar1.LargeChange = 100
-        Call HScorllChange()
+        Call HScrollChange()
 
         Xlength = 600
         PlotMode = 1

@@ -217,7 +217,7 @@ Partial Public Class frmMain
    Private Sub btnDrawCurve_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
    End Sub
-   Private Sub frmlimitCounter_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+   Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
       Dim i As Integer = 0
       Dim d As Single
       Dim c As String = ""

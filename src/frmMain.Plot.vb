@@ -2,7 +2,6 @@ Imports System.IO.Ports
 
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
-#Region "Member Vars"
 
     ''' <summary>
     ''' Draws both curves, the dashed grid and the time labels into a new bitmap sized to picBox1.
@@ -545,6 +544,5 @@ Partial Public Class frmMain
             Return True
     End Function
 
-#End Region
 
 End Class

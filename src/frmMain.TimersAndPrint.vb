@@ -260,7 +260,7 @@ CP02:
 			eHumi(index) = 0
 			eTime(index) = Nothing
 		Next 
-		HScorllChange()
+		HScrollChange()
 		' Timer2 is stopped so that its next tick does not replace the scrolled view with the
 		' newest data.
 		Timer2.Enabled = False
@@ -268,7 +268,7 @@ CP02:
 		LabelDateTime()
 	End Sub
 	
-	Sub HScorllChange()
+	Sub HScrollChange()
 		Dim ScrollBar_Begin As Integer
 		Dim ScrollBar_End As Integer
 		Dim dtTemp As DataView
@@ -374,7 +374,7 @@ CP02:
 	End Function
 	
 	
-	Private Sub BunFloor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BunFloor.Click
+	Private Sub btnFloor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFloor.Click
 		frmLimitCounter.Show()
 	End Sub
 	

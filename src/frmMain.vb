@@ -100,10 +100,10 @@ Partial Public Class frmMain
     Public dc2 As DataColumn
     Private eStart As Integer = 0
     ''' <summary>
-    ''' Defaults to 0, which equals Normnal.
+    ''' Defaults to 0, which equals Normal.
     ''' </summary>
     Private DisplayMode As Integer
-    Private Const Normnal As Integer = 0
+    Private Const Normal As Integer = 0
     Private Const FileLoaded As Integer = 1
     Private Const Loggered As Integer = 2
 

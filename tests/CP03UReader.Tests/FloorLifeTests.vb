@@ -17,7 +17,7 @@ Public Class FloorLifeTests
             Answers.Enqueue(Path.Combine(Folder, "floor.rec"))
             Main.OpenFile.PerformClick()
         End If
-        Main.BunFloor.PerformClick()
+        Main.btnFloor.PerformClick()
         Return CP03UReader.My.MyProject.Forms.frmLimitCounter
     End Function
 

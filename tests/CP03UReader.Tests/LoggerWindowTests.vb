@@ -57,7 +57,7 @@ Public Class LoggerWindowTests
                     Dim window As frmAdapter = OpenLoggerWindow()
                     window.optF.Checked = True
                     window.chklogger.Checked = False
-                    window.chkEarse.Checked = False
+                    window.chkErase.Checked = False
                     window.cmdSetup.PerformClick()
                     window.Close()
                     window = OpenLoggerWindow()
@@ -68,7 +68,7 @@ Public Class LoggerWindowTests
                     Assert.Equal("2", window.lblRecorded.Text)
                     Assert.Equal(1, Main.dtDispBuf.Rows.Count)
 
-                    window.chkEarse.Checked = True
+                    window.chkErase.Checked = True
                     window.cmdSetup.PerformClick()
                     Assert.Equal(0, Main.dtDispBuf.Rows.Count)
                     window.Close()
