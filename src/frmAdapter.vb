@@ -291,7 +291,7 @@ NextFind:
             frmMain.dtDispBuf.Clear()
             frmMain.HScrollBar1.LargeChange = 100
             frmMain.HScrollChange()
-            frmMain.Xlength = 600
+            frmMain.Xlength = XPlot
             frmMain.PlotMode = 1
             frmMain.PlotData1()
             frmMain.lblDateTimeMode = 2
@@ -591,7 +591,7 @@ Errorhand:
 
         frmMain.HScrollBar1.LargeChange = 100
         frmMain.HScrollChange()
-        frmMain.Xlength = 600
+        frmMain.Xlength = XPlot
         frmMain.PlotMode = 1
         frmMain.PlotData1()
         frmMain.lblDateTimeMode = 2

@@ -520,7 +520,7 @@ Partial Public Class frmMain
 		Next
 
 		' Clears all 601 history slots, indices 0 to 600.
-		For k = 0 To 600
+		For k = 0 To XPlot
 			eTemp(k) = 0
 			eHumi(k) = 0
 			eTime(k) = Nothing

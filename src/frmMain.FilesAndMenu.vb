@@ -108,7 +108,7 @@ Partial Public Class frmMain
         HScrollBar1.LargeChange = 100
         Call HScrollChange()
 
-        Xlength = 600
+        Xlength = XPlot
         PlotMode = 1
         Call PlotData1() '将数据集中的值画在图背景上
         lblDateTimeMode = 2
@@ -169,7 +169,7 @@ Partial Public Class frmMain
         HScrollBar1.LargeChange = 100
         Call HScrollChange()
 
-        Xlength = 600
+        Xlength = XPlot
         PlotMode = 1
         Call PlotData1() '将数据集中的值画在图背景上
         lblDateTimeMode = 2

@@ -174,7 +174,7 @@ Partial Public Class frmMain
       ' Maps the cursor x position onto the 600-sample range. The division is floating point and
       ' the Integer assignment rounds it. For example, with a width of 500 and X = 250, 0.5 × 600
       ' gives sample 300. A drag past an edge stays on the first or last sample.
-      n = (MarkerX / picBox1.Width) * 600
+      n = (MarkerX / picBox1.Width) * XPlot
       If n < 0 Then n = 0
       If n > 599 Then n = 599
       lblTemp.Text = eTemp(n)

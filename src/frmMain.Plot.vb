@@ -38,7 +38,7 @@ Partial Public Class frmMain
 
 
             'Determine the scale for X axis.
-            sngCompress = Xlength / 600
+            sngCompress = Xlength / XPlot
             ' Both arrays take PointArray's size, but the loops below write up to index 600, so
             ' PointArray must have an upper bound of at least 600.
             ReDim TPointArray(PointArray.GetUpperBound(0))
@@ -57,7 +57,7 @@ Partial Public Class frmMain
                     sngRange = Val(CobT1.Text) - Val(CobT2.Text)
                     ' Dividing the width by 600 puts index 600 on the right edge; for a width of
                     ' 600 this is one pixel per sample.
-                    sngxScale = picBox1.Width / 600
+                    sngxScale = picBox1.Width / XPlot
                     sngyScale = picBox1.Height / sngRange
                     For i = 0 To Xlength - 1
                         TPointArray(i).X = i * sngxScale
@@ -70,11 +70,11 @@ Partial Public Class frmMain
                     Next i
                     ' With more than 600 samples the whole array is already filled, so no padding
                     ' is needed.
-                    If Xlength > 600 Then
+                    If Xlength > XPlot Then
                     Else
                         ' Every point past the last sample repeats that sample, so the unused end
                         ' of the line collapses to one point and draws nothing.
-                        For i = Xlength - 1 To 600
+                        For i = Xlength - 1 To XPlot
                             TPointArray(i).Y = Comtemp
                             TPointArray(i).X = aX
                         Next i
@@ -88,9 +88,9 @@ Partial Public Class frmMain
                         Comtemp = (sngRange - (eHumi(i) - Val(cobH2.Text))) * sngyScale
                         aX = i * sngxScale
                     Next i
-                    If Xlength > 600 Then
+                    If Xlength > XPlot Then
                     Else
-                        For i = Xlength - 1 To 600
+                        For i = Xlength - 1 To XPlot
                             HPointArray(i).Y = Comtemp
                             HPointArray(i).X = aX
                         Next i
@@ -100,9 +100,9 @@ Partial Public Class frmMain
                 Case 1
                     'When user select function curves to plot
                     sngRange = Val(CobT1.Text) - Val(CobT2.Text)
-                    sngxScale = picBox1.Width / 600
+                    sngxScale = picBox1.Width / XPlot
                     sngyScale = picBox1.Height / sngRange
-                    For i = 0 To 600     'Xlength Just for compare curves
+                    For i = 0 To XPlot     'Xlength Just for compare curves
 
                         TPointArray(i).X = i * sngxScale
                         ' Spreads Xlength samples over 601 points, and the Single index is rounded
@@ -115,7 +115,7 @@ Partial Public Class frmMain
                     Next i
                     sngRange = Val(CobH1.Text) - Val(cobH2.Text)
                     sngyScale = picBox1.Height / sngRange
-                    For i = 0 To 600     'Xlength Just for compare curves
+                    For i = 0 To XPlot     'Xlength Just for compare curves
 
                         HPointArray(i).X = i * sngxScale
                         HPointArray(i).Y = (sngRange - (eHumi(i * sngCompress) - Val(cobH2.Text))) * sngyScale
@@ -126,9 +126,9 @@ Partial Public Class frmMain
                 Case 2
                     'When user select time curves to plot
                     sngRange = Val(CobT1.Text) - Val(CobT2.Text)
-                    sngxScale = picBox1.Width / 600
+                    sngxScale = picBox1.Width / XPlot
                     sngyScale = picBox1.Height / sngRange
-                    For i = 0 To 600
+                    For i = 0 To XPlot
 
                         ' Formatting to a time and parsing it back drops the date, so ToOADate
                         ' yields only the fraction of the day. For example, 12:00:00 gives 0.5,
@@ -154,7 +154,7 @@ Partial Public Class frmMain
                     sngyScale = picBox1.Height / sngRange
                     aX = 0
                     Comtemp = 0
-                    For i = 0 To 600
+                    For i = 0 To XPlot
 
                         trr = Format(eTime(i), "HH:mm:ss")
                         AM = trr.ToOADate
@@ -321,7 +321,7 @@ Partial Public Class frmMain
             gr = System.Drawing.Graphics.FromImage(img)
 
             'Determine the scale for X axis.
-            sngCompress = Xlength / 600
+            sngCompress = Xlength / XPlot
             ReDim TPointArray(PointArray.GetUpperBound(0))
             ReDim HPointArray(PointArray.GetUpperBound(0))
             TgridLines.Width = 2
@@ -338,7 +338,7 @@ Partial Public Class frmMain
                 Case 0
 
                     sngRange = Val(CobT1.Text) - Val(CobT2.Text)
-                    sngxScale = picBox1.Width / 600
+                    sngxScale = picBox1.Width / XPlot
                     sngyScale = picBox1.Height / sngRange
                     For i = 0 To Xlength - 1
                         TPointArray(i).X = i * sngxScale
@@ -349,11 +349,11 @@ Partial Public Class frmMain
                         Comtemp = picBox1.Height - (TransTemp(eTemp(i)) - Val(CobT2.Text)) * sngyScale
                         aX = i * sngxScale
                     Next i
-                    If Xlength > 600 Then
+                    If Xlength > XPlot Then
                     Else
                         ' This pads from the last sample to index 600 with a repeat of that
                         ' sample, so nothing is drawn past it.
-                        For i = Xlength - 1 To 600
+                        For i = Xlength - 1 To XPlot
                             TPointArray(i).Y = Comtemp
                             TPointArray(i).X = aX
                         Next i
@@ -368,9 +368,9 @@ Partial Public Class frmMain
                         Comtemp = picBox1.Height - (eHumi(i) - Val(cobH2.Text)) * sngyScale
                         aX = i * sngxScale
                     Next i
-                    If Xlength > 600 Then
+                    If Xlength > XPlot Then
                     Else
-                        For i = Xlength - 1 To 600
+                        For i = Xlength - 1 To XPlot
                             HPointArray(i).Y = Comtemp
                             HPointArray(i).X = aX
                         Next i
@@ -379,9 +379,9 @@ Partial Public Class frmMain
                 Case 1
                     ' Up to 600 samples are drawn one per x step, and the rest are padded from
                     ' index Xlength onwards.
-                    If Xlength <= 600 Then
+                    If Xlength <= XPlot Then
                         sngRange = Val(CobT1.Text) - Val(CobT2.Text)
-                        sngxScale = picBox1.Width / 600
+                        sngxScale = picBox1.Width / XPlot
                         sngyScale = picBox1.Height / sngRange
                         For i = 0 To Xlength - 1
                             TPointArray(i).X = i * sngxScale
@@ -389,7 +389,7 @@ Partial Public Class frmMain
                             Comtemp = picBox1.Height - (TransTemp(eTemp(i)) - Val(CobT2.Text)) * sngyScale
                             aX = i * sngxScale
                         Next i
-                        For i = Xlength To 600
+                        For i = Xlength To XPlot
                             TPointArray(i).X = aX
                             TPointArray(i).Y = Comtemp
                         Next i
@@ -402,16 +402,16 @@ Partial Public Class frmMain
                             Comtemp = picBox1.Height - (eHumi(i) - Val(cobH2.Text)) * sngyScale
                             aX = i * sngxScale
                         Next i
-                        For i = Xlength To 600
+                        For i = Xlength To XPlot
                             HPointArray(i).X = aX
                             HPointArray(i).Y = Comtemp
                         Next i
                     Else
                         sngRange = Val(CobT1.Text) - Val(CobT2.Text)
-                        sngxScale = picBox1.Width / 600
+                        sngxScale = picBox1.Width / XPlot
                         sngyScale = picBox1.Height / sngRange
                         ' Above 600 samples only the first 601 are drawn, one per x step.
-                        For i = 0 To 600     'Xlength Just for compare curves
+                        For i = 0 To XPlot     'Xlength Just for compare curves
 
                             TPointArray(i).X = i * sngxScale
                             TPointArray(i).Y = picBox1.Height - (TransTemp(eTemp(i)) - Val(CobT2.Text)) * sngyScale
@@ -420,7 +420,7 @@ Partial Public Class frmMain
                         Next i
                         sngRange = Val(CobH1.Text) - Val(cobH2.Text)
                         sngyScale = picBox1.Height / sngRange
-                        For i = 0 To 600     'Xlength Just for compare curves
+                        For i = 0 To XPlot     'Xlength Just for compare curves
 
                             HPointArray(i).X = i * sngxScale
                             HPointArray(i).Y = picBox1.Height - (eHumi(i) - Val(cobH2.Text)) * sngyScale
@@ -432,9 +432,9 @@ Partial Public Class frmMain
                 'Draw time curve
                 Case 2
                     sngRange = Val(CobT1.Text) - Val(CobT2.Text)
-                    sngxScale = picBox1.Width / 600
+                    sngxScale = picBox1.Width / XPlot
                     sngyScale = picBox1.Height / sngRange
-                    For i = 0 To 600
+                    For i = 0 To XPlot
 
                         ' The date is dropped as in PlotData, so x is the time of day times the
                         ' width.
@@ -458,7 +458,7 @@ Partial Public Class frmMain
                     sngyScale = picBox1.Height / sngRange
                     aX = 0
                     Comtemp = 0
-                    For i = 0 To 600
+                    For i = 0 To XPlot
 
                         trr = Format(eTime(i), "HH:mm:ss")
                         AM = trr.ToOADate

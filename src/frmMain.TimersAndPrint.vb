@@ -219,7 +219,7 @@ CP02:
 		
 		DispCount = dtDispBuf.Rows.Count
 		If DispCount = 0 Then Exit Sub
-		If DispCount <= 600 Then
+		If DispCount <= XPlot Then
 			For DispCount2 = 0 To DispCount - 1
 				Try
 					eHumi(DispCount2) = dtDispBuf.Rows(DispCount2)("Humi")
@@ -232,9 +232,9 @@ CP02:
 		Else
 			' Above 600 rows, the 600 chart slots sample rows at a fixed step. With 1500 rows the
 			' step is 2.5, so slot 1 reads row 2 and slot 2 reads row 5 (rounded).
-			DecreaseMode = (DispCount / 600)
+			DecreaseMode = (DispCount / XPlot)
 			DispCount2 = 0
-			DispCount = 600
+			DispCount = XPlot
 			For index = 0 To 599
 				Try
 					eHumi(index) = dtDispBuf.Rows(DispCount2)("Humi")
@@ -295,7 +295,7 @@ CP02:
 		
 		' If the window has fewer than 600 rows, Delta is below 1 and adjacent slots repeat the
 		' same row.
-		Delta = (ScrollBar_End - ScrollBar_Begin) / 600
+		Delta = (ScrollBar_End - ScrollBar_Begin) / XPlot
 		For index = 0 To 599
 			StartRow = ScrollBar_Begin + (index * Delta)
 			' The last row is clamped so that rounding never indexes past the end of the view.

@@ -60,7 +60,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' VB array bounds are inclusive: this holds 601 points, indices 0 to 600.
     ''' </summary>
-    Private PointArray(600) As PointF
+    Private PointArray(XPlot) As PointF
     ''' <summary>
     ''' Declared without bounds, so this stays Nothing until ReDim or assignment; indexing it
     ''' earlier throws.
