@@ -183,7 +183,7 @@ Public Class frmLimitCounter
                     ' ExceedTime adds up every period, while rPercent below covers only the period
                     ' just closed.
                     ExceedTime = ExceedTime + AlarmCountOA - FirstExceedOA
-                    ExceedTimeOA = ExceedTime / CDbl(TotalTime.ToString()) * 100
+                    ExceedTimeOA = ExceedTime / TotalTime * 100
                     lblPercent.Text = Format(ExceedTimeOA, "0.00000") + "%"
                     FinishExceed = frmMain.dtDispBuf.Rows(i)("aTime")
                     rPercent = ((AlarmCountOA - FirstExceedOA) / TotalTime) * 100
@@ -207,7 +207,7 @@ Public Class frmLimitCounter
                 lblPercent.Text = "0.00%"
                 lblExceed.Text = 0
             Else
-                ExceedTimeOA = ExceedTime / CDbl(TotalTime.ToString()) * 100
+                ExceedTimeOA = ExceedTime / TotalTime * 100
                 lblPercent.Text = Format(ExceedTimeOA, "0.00000") + "%"
                 lblExceed.Text = DateTime2String(ExceedTime)
             End If
@@ -245,7 +245,7 @@ Public Class frmLimitCounter
                     aTime2 = CDate(aTime1)
                     AlarmCountOA = aTime2.ToOADate
                     ExceedTime = ExceedTime + AlarmCountOA - FirstExceedOA
-                    ExceedTimeOA = ExceedTime / CDbl(TotalTime.ToString()) * 100
+                    ExceedTimeOA = ExceedTime / TotalTime * 100
                     lblPercent.Text = Format(ExceedTimeOA, "0.00000") + "%"
                     FinishExceed = frmMain.dtDispBuf.Rows(i)("aTime")
                     rPercent = ((AlarmCountOA - FirstExceedOA) / TotalTime) * 100
@@ -265,7 +265,7 @@ Public Class frmLimitCounter
                 lblPercent.Text = "0.00%"
                 lblExceed.Text = 0
             Else
-                ExceedTimeOA = ExceedTime / CDbl(TotalTime.ToString()) * 100
+                ExceedTimeOA = ExceedTime / TotalTime * 100
                 lblPercent.Text = Format(ExceedTimeOA, "0.00000") + "%"
                 lblExceed.Text = DateTime2String(ExceedTime)
             End If

@@ -117,7 +117,7 @@ Partial Public Class frmMain
 
 		Dim delID As Integer
 		delID = 0
-		temp = CStr(0)
+		temp = "0"
 		' Removes rows whose Humi equals "0", restarting from row 0 after each removal; the loop
 		' ends when indexing past the last row throws.
 		While (True)
@@ -516,7 +516,7 @@ Partial Public Class frmMain
 
 		Me.dtDispBuf.Rows.Clear()
 		For k = 1 To 7
-			Me.Controls("lblTime" & CStr(k)).Text = ""
+			Me.Controls("lblTime" & k).Text = ""
 		Next
 
 		' Clears all 601 history slots, indices 0 to 600.

@@ -319,7 +319,7 @@ Partial Public Class frmMain
 
         Dpoint = IIf(EuropeType, ";", ",")
 
-        Debug.Print(CStr(dt0.Rows.Count))
+        Debug.Print(dt0.Rows.Count)
 
         If My.Computer.FileSystem.FileExists(T0) Then
 

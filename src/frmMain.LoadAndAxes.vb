@@ -166,11 +166,9 @@ Partial Public Class frmMain
       Dim n As Integer
       Dim strA As String
       Dim strB() As String
-      Dim tt As New ToolTip
       MarkerX = e.X
       MarkerY = e.Y
 
-      tt.Active = True
       ' Maps the cursor x position onto the 600-sample range. The division is floating point and
       ' the Integer assignment rounds it. For example, with a width of 500 and X = 250, 0.5 × 600
       ' gives sample 300. A drag past an edge stays on the first or last sample.

@@ -45,7 +45,6 @@ Partial Public Class frmMain
             ReDim HPointArray(PointArray.GetUpperBound(0))
             Dim AM As Double
             Dim HHG As Integer
-            Dim whw As Integer
             Dim trr As Date
 
             Select Case DispMode
@@ -328,7 +327,6 @@ Partial Public Class frmMain
             PlotLines.Width = 2
             Dim AM As Double
             Dim HHG As Integer
-            Dim whw As Integer
             Dim trr As Date
 
             ' PlotMode 1 to 3 select cases 0 to 2. PlotMode 4 matches no case, so both arrays keep
