@@ -24,7 +24,7 @@ Partial Class frmMain
     Friend WithEvents lblT10 As System.Windows.Forms.Label
     Friend WithEvents lblH10 As System.Windows.Forms.Label
     Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
-    Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents Files As System.Windows.Forms.ToolStripDropDownButton
     Friend WithEvents SaveAs As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CobH1 As System.Windows.Forms.ComboBox
     Friend WithEvents cobH2 As System.Windows.Forms.ComboBox
@@ -36,10 +36,10 @@ Partial Class frmMain
     Friend WithEvents lblTime7 As System.Windows.Forms.Label
     Friend WithEvents lblTime5 As System.Windows.Forms.Label
     Friend WithEvents lblTime6 As System.Windows.Forms.Label
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btnLarge As System.Windows.Forms.Button
     Friend WithEvents btnSmall As System.Windows.Forms.Button
-    Friend WithEvents Button3 As System.Windows.Forms.Button
-    Friend WithEvents Button6 As System.Windows.Forms.Button
+    Friend WithEvents btnUnit As System.Windows.Forms.Button
+    Friend WithEvents btnTrace As System.Windows.Forms.Button
     Friend WithEvents PrinterPToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ExitEToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Label28 As System.Windows.Forms.Label

@@ -327,7 +327,7 @@ Partial Public Class frmMain
 
 
 	Private Sub btnSmall_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSmall.Click
-		Dim aaa As Integer
+		Dim NewValue As Integer
 		' Zooming needs at least four buffered rows.
 		If dtDispBuf.Rows.Count < 4 Then
 			Exit Sub
@@ -343,10 +343,10 @@ Partial Public Class frmMain
 					HScrollBar1.Value = 0
 					HScrollBar1.LargeChange = 100
 				Else
-					aaa = HScrollBar1.LargeChange
-					aaa *= 2
-					If aaa > 100 Then aaa = 100
-					HScrollBar1.LargeChange = aaa
+					NewValue = HScrollBar1.LargeChange
+					NewValue *= 2
+					If NewValue > 100 Then NewValue = 100
+					HScrollBar1.LargeChange = NewValue
 				End If
 
 		End Select
@@ -356,8 +356,8 @@ Partial Public Class frmMain
 	End Sub
 
 
-	Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
-		Dim aaa As Integer
+	Private Sub btnLarge_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLarge.Click
+		Dim NewValue As Integer
 
 		If dtDispBuf.Rows.Count < 4 Then
 			Exit Sub
@@ -371,10 +371,10 @@ Partial Public Class frmMain
 			HScrollBar1.Value = 0
 			HScrollBar1.LargeChange = 100
 		Else
-			aaa = HScrollBar1.LargeChange
-			aaa /= 2
-			If aaa < 1 Then aaa = 1
-			HScrollBar1.LargeChange = aaa
+			NewValue = HScrollBar1.LargeChange
+			NewValue /= 2
+			If NewValue < 1 Then NewValue = 1
+			HScrollBar1.LargeChange = NewValue
 		End If
 
 		HScrollChange()
@@ -383,7 +383,7 @@ Partial Public Class frmMain
 	End Sub
 
 	Private Sub btnLeft_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-		Dim aaa As Integer
+		Dim NewValue As Integer
 
 		Select Case DisplayMode
 			Case 0
@@ -396,11 +396,11 @@ Partial Public Class frmMain
 					HScrollChange()
 				Else
 					dtDispBuf.Rows.Clear()
-					aaa = HScrollBar1.Value
+					NewValue = HScrollBar1.Value
 					' Pages back by 10, never below 0.
-					aaa -= 10
-					If aaa < 0 Then aaa = 0
-					HScrollBar1.Value = aaa
+					NewValue -= 10
+					If NewValue < 0 Then NewValue = 0
+					HScrollBar1.Value = NewValue
 					HScrollChange()
 
 				End If
@@ -418,7 +418,7 @@ Partial Public Class frmMain
 	End Sub
 
 	Private Sub btnRight_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-		Dim aaa As Integer
+		Dim NewValue As Integer
 
 		Select Case DisplayMode
 			Case 0
@@ -432,11 +432,11 @@ Partial Public Class frmMain
 					HScrollChange()
 				Else
 					dtDispBuf.Rows.Clear()
-					aaa = HScrollBar1.Value
+					NewValue = HScrollBar1.Value
 					' Pages forward by 10, never past 90.
-					aaa += 10
-					If aaa > 90 Then aaa = 90
-					HScrollBar1.Value = aaa
+					NewValue += 10
+					If NewValue > 90 Then NewValue = 90
+					HScrollBar1.Value = NewValue
 					HScrollChange()
 				End If
 			Case 1

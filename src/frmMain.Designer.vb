@@ -31,7 +31,7 @@ Partial Class frmMain
         Me.lblT10 = New System.Windows.Forms.Label
         Me.lblH10 = New System.Windows.Forms.Label
         Me.ToolStrip1 = New System.Windows.Forms.ToolStrip
-        Me.ToolStripButton1 = New System.Windows.Forms.ToolStripDropDownButton
+        Me.Files = New System.Windows.Forms.ToolStripDropDownButton
         Me.OpenFile = New System.Windows.Forms.ToolStripMenuItem
         Me.SaveAs = New System.Windows.Forms.ToolStripMenuItem
         Me.PrinterPToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
@@ -51,10 +51,10 @@ Partial Class frmMain
         Me.lblTime7 = New System.Windows.Forms.Label
         Me.lblTime5 = New System.Windows.Forms.Label
         Me.lblTime6 = New System.Windows.Forms.Label
-        Me.Button1 = New System.Windows.Forms.Button
+        Me.btnLarge = New System.Windows.Forms.Button
         Me.btnSmall = New System.Windows.Forms.Button
-        Me.Button3 = New System.Windows.Forms.Button
-        Me.Button6 = New System.Windows.Forms.Button
+        Me.btnUnit = New System.Windows.Forms.Button
+        Me.btnTrace = New System.Windows.Forms.Button
         Me.Label28 = New System.Windows.Forms.Label
         Me.Label30 = New System.Windows.Forms.Label
         Me.Label31 = New System.Windows.Forms.Label
@@ -332,22 +332,22 @@ Partial Class frmMain
         'ToolStrip1
         '
         Me.ToolStrip1.ImageScalingSize = New System.Drawing.Size(36, 36)
-        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripButton1, Me.Logger, Me.Version, Me.Exitb})
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Files, Me.Logger, Me.Version, Me.Exitb})
         Me.ToolStrip1.Location = New System.Drawing.Point(0, 0)
         Me.ToolStrip1.Name = "ToolStrip1"
         Me.ToolStrip1.Size = New System.Drawing.Size(1013, 58)
         Me.ToolStrip1.TabIndex = 58
         Me.ToolStrip1.Text = "ToolStrip1"
         '
-        'ToolStripButton1
+        'Files
         '
-        Me.ToolStripButton1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.OpenFile, Me.SaveAs, Me.PrinterPToolStripMenuItem, Me.ExitEToolStripMenuItem})
-        Me.ToolStripButton1.Image = CType(resources.GetObject("ToolStripButton1.Image"), System.Drawing.Image)
-        Me.ToolStripButton1.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolStripButton1.Name = "ToolStripButton1"
-        Me.ToolStripButton1.Size = New System.Drawing.Size(58, 55)
-        Me.ToolStripButton1.Text = "Files(&F)"
-        Me.ToolStripButton1.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.Files.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.OpenFile, Me.SaveAs, Me.PrinterPToolStripMenuItem, Me.ExitEToolStripMenuItem})
+        Me.Files.Image = CType(resources.GetObject("Files.Image"), System.Drawing.Image)
+        Me.Files.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.Files.Name = "Files"
+        Me.Files.Size = New System.Drawing.Size(58, 55)
+        Me.Files.Text = "Files(&F)"
+        Me.Files.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
         '
         'OpenFile
         '
@@ -526,17 +526,17 @@ Partial Class frmMain
         Me.lblTime6.TabIndex = 69
         Me.lblTime6.Text = "00:00"
         '
-        'Button1
+        'btnLarge
         '
-        Me.Button1.BackgroundImageLayout = System.Windows.Forms.ImageLayout.None
-        Me.Button1.CausesValidation = False
-        Me.Button1.Cursor = System.Windows.Forms.Cursors.Default
-        Me.Button1.Image = CType(resources.GetObject("Button1.Image"), System.Drawing.Image)
-        Me.Button1.Location = New System.Drawing.Point(308, 61)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(50, 45)
-        Me.Button1.TabIndex = 70
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.btnLarge.BackgroundImageLayout = System.Windows.Forms.ImageLayout.None
+        Me.btnLarge.CausesValidation = False
+        Me.btnLarge.Cursor = System.Windows.Forms.Cursors.Default
+        Me.btnLarge.Image = CType(resources.GetObject("btnLarge.Image"), System.Drawing.Image)
+        Me.btnLarge.Location = New System.Drawing.Point(308, 61)
+        Me.btnLarge.Name = "btnLarge"
+        Me.btnLarge.Size = New System.Drawing.Size(50, 45)
+        Me.btnLarge.TabIndex = 70
+        Me.btnLarge.UseVisualStyleBackColor = True
         '
         'btnSmall
         '
@@ -550,30 +550,30 @@ Partial Class frmMain
         Me.btnSmall.TabIndex = 71
         Me.btnSmall.UseVisualStyleBackColor = True
         '
-        'Button3
+        'btnUnit
         '
-        Me.Button3.BackgroundImageLayout = System.Windows.Forms.ImageLayout.None
-        Me.Button3.CausesValidation = False
-        Me.Button3.Cursor = System.Windows.Forms.Cursors.Default
-        Me.Button3.Image = CType(resources.GetObject("Button3.Image"), System.Drawing.Image)
-        Me.Button3.Location = New System.Drawing.Point(199, 61)
-        Me.Button3.Name = "Button3"
-        Me.Button3.Size = New System.Drawing.Size(50, 45)
-        Me.Button3.TabIndex = 72
-        Me.Button3.UseVisualStyleBackColor = True
+        Me.btnUnit.BackgroundImageLayout = System.Windows.Forms.ImageLayout.None
+        Me.btnUnit.CausesValidation = False
+        Me.btnUnit.Cursor = System.Windows.Forms.Cursors.Default
+        Me.btnUnit.Image = CType(resources.GetObject("btnUnit.Image"), System.Drawing.Image)
+        Me.btnUnit.Location = New System.Drawing.Point(199, 61)
+        Me.btnUnit.Name = "btnUnit"
+        Me.btnUnit.Size = New System.Drawing.Size(50, 45)
+        Me.btnUnit.TabIndex = 72
+        Me.btnUnit.UseVisualStyleBackColor = True
         '
-        'Button6
+        'btnTrace
         '
-        Me.Button6.BackColor = System.Drawing.SystemColors.Control
-        Me.Button6.BackgroundImageLayout = System.Windows.Forms.ImageLayout.None
-        Me.Button6.CausesValidation = False
-        Me.Button6.Cursor = System.Windows.Forms.Cursors.Default
-        Me.Button6.Image = CType(resources.GetObject("Button6.Image"), System.Drawing.Image)
-        Me.Button6.Location = New System.Drawing.Point(255, 61)
-        Me.Button6.Name = "Button6"
-        Me.Button6.Size = New System.Drawing.Size(50, 45)
-        Me.Button6.TabIndex = 75
-        Me.Button6.UseVisualStyleBackColor = False
+        Me.btnTrace.BackColor = System.Drawing.SystemColors.Control
+        Me.btnTrace.BackgroundImageLayout = System.Windows.Forms.ImageLayout.None
+        Me.btnTrace.CausesValidation = False
+        Me.btnTrace.Cursor = System.Windows.Forms.Cursors.Default
+        Me.btnTrace.Image = CType(resources.GetObject("btnTrace.Image"), System.Drawing.Image)
+        Me.btnTrace.Location = New System.Drawing.Point(255, 61)
+        Me.btnTrace.Name = "btnTrace"
+        Me.btnTrace.Size = New System.Drawing.Size(50, 45)
+        Me.btnTrace.TabIndex = 75
+        Me.btnTrace.UseVisualStyleBackColor = False
         '
         'Label28
         '
@@ -862,10 +862,10 @@ Partial Class frmMain
         Me.Controls.Add(Me.lblTime)
         Me.Controls.Add(Me.Label30)
         Me.Controls.Add(Me.Label28)
-        Me.Controls.Add(Me.Button6)
-        Me.Controls.Add(Me.Button3)
+        Me.Controls.Add(Me.btnTrace)
+        Me.Controls.Add(Me.btnUnit)
         Me.Controls.Add(Me.btnSmall)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.btnLarge)
         Me.Controls.Add(Me.lblTime6)
         Me.Controls.Add(Me.lblTime5)
         Me.Controls.Add(Me.lblTime7)

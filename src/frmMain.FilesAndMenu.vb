@@ -178,12 +178,12 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub Button6_Click(sender As System.Object, e As System.EventArgs) Handles Button6.Click
+    Private Sub btnTrace_Click(sender As System.Object, e As System.EventArgs) Handles btnTrace.Click
         TraceOn = Not TraceOn
         If TraceOn Then
-            Button6.BackColor = Color.DarkOrchid
+            btnTrace.BackColor = Color.DarkOrchid
         Else
-            Button6.BackColor = Color.LightGray
+            btnTrace.BackColor = Color.LightGray
         End If
     End Sub
 

@@ -380,7 +380,7 @@ Partial Public Class frmMain
    ''' Toggling the unit resets the range to full scale: 0 to 180 in Fahrenheit or 0 to 100 in
    ''' Celsius. The new unit is saved to the ini file before the lists are rebuilt.
    ''' </summary>
-   Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+   Private Sub btnUnit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUnit.Click
       If TempType = "C" Then
          TempType = "F"
          lblT10.Text = "˚F"

@@ -12,7 +12,7 @@ Partial Public Class frmMain
 
             'Declare a bunch of vars- first ten for outer grids
             Dim i As Integer
-            Dim aX As Integer
+            Dim LastX As Integer
             Dim TgridLines As Pen = New Pen(Color.Red)
             Dim HgridLines As Pen = New Pen(Color.Blue)
             Dim PlotLines As Pen = New Pen(Color.Green)
@@ -27,7 +27,7 @@ Partial Public Class frmMain
             Dim sngxScale As Single
             Dim sngyScale As Single
             Dim sngRange As Single
-            Dim Comtemp As Single
+            Dim LastY As Single
 
             'Set height and width of image/control window and assign image to control
 
@@ -43,9 +43,9 @@ Partial Public Class frmMain
             ' PointArray must have an upper bound of at least 600.
             ReDim TPointArray(PointArray.GetUpperBound(0))
             ReDim HPointArray(PointArray.GetUpperBound(0))
-            Dim AM As Double
-            Dim HHG As Integer
-            Dim trr As Date
+            Dim DayFraction As Double
+            Dim TimeX As Integer
+            Dim ClockTime As Date
 
             Select Case DispMode
 
@@ -64,8 +64,8 @@ Partial Public Class frmMain
                         ' limits 50 and -10 and a height of 300, the scale is 5 and 20 maps to
                         ' (60 - 30) * 5 = 150.
                         TPointArray(i).Y = (sngRange - (eTemp(i) - Val(CobT2.Text))) * sngyScale
-                        Comtemp = (sngRange - (eTemp(i) - Val(CobT2.Text))) * sngyScale
-                        aX = i * sngxScale
+                        LastY = (sngRange - (eTemp(i) - Val(CobT2.Text))) * sngyScale
+                        LastX = i * sngxScale
                     Next i
                     ' With more than 600 samples the whole array is already filled, so no padding
                     ' is needed.
@@ -74,8 +74,8 @@ Partial Public Class frmMain
                         ' Every point past the last sample repeats that sample, so the unused end
                         ' of the line collapses to one point and draws nothing.
                         For i = Xlength - 1 To XPlot
-                            TPointArray(i).Y = Comtemp
-                            TPointArray(i).X = aX
+                            TPointArray(i).Y = LastY
+                            TPointArray(i).X = LastX
                         Next i
 
                     End If
@@ -84,14 +84,14 @@ Partial Public Class frmMain
                     For i = 0 To Xlength - 1
                         HPointArray(i).X = i * sngxScale
                         HPointArray(i).Y = (sngRange - (eHumi(i) - Val(cobH2.Text))) * sngyScale
-                        Comtemp = (sngRange - (eHumi(i) - Val(cobH2.Text))) * sngyScale
-                        aX = i * sngxScale
+                        LastY = (sngRange - (eHumi(i) - Val(cobH2.Text))) * sngyScale
+                        LastX = i * sngxScale
                     Next i
                     If Xlength > XPlot Then
                     Else
                         For i = Xlength - 1 To XPlot
-                            HPointArray(i).Y = Comtemp
-                            HPointArray(i).X = aX
+                            HPointArray(i).Y = LastY
+                            HPointArray(i).X = LastX
                         Next i
                     End If
 
@@ -109,8 +109,8 @@ Partial Public Class frmMain
                         ' eTemp(600) and point 600 reads eTemp(1200). eTemp therefore needs an
                         ' index of Xlength.
                         TPointArray(i).Y = (sngRange - (eTemp(i * sngCompress) - Val(CobT2.Text))) * sngyScale
-                        Comtemp = (sngRange - (eTemp(i * sngCompress) - Val(CobT2.Text))) * sngyScale
-                        aX = i * sngxScale
+                        LastY = (sngRange - (eTemp(i * sngCompress) - Val(CobT2.Text))) * sngyScale
+                        LastX = i * sngxScale
                     Next i
                     sngRange = Val(CobH1.Text) - Val(cobH2.Text)
                     sngyScale = picBox1.Height / sngRange
@@ -118,8 +118,8 @@ Partial Public Class frmMain
 
                         HPointArray(i).X = i * sngxScale
                         HPointArray(i).Y = (sngRange - (eHumi(i * sngCompress) - Val(cobH2.Text))) * sngyScale
-                        Comtemp = (sngRange - (eHumi(i * sngCompress) - Val(cobH2.Text))) * sngyScale
-                        aX = i * sngxScale
+                        LastY = (sngRange - (eHumi(i * sngCompress) - Val(cobH2.Text))) * sngyScale
+                        LastX = i * sngxScale
                     Next i
                     Debug.Print(i)
                 Case 2
@@ -132,41 +132,41 @@ Partial Public Class frmMain
                         ' Formatting to a time and parsing it back drops the date, so ToOADate
                         ' yields only the fraction of the day. For example, 12:00:00 gives 0.5,
                         ' which is x = 300 on a width of 600.
-                        trr = Format(eTime(i), "HH:mm:ss")
-                        AM = trr.ToOADate
-                        HHG = AM * picBox1.Width
+                        ClockTime = Format(eTime(i), "HH:mm:ss")
+                        DayFraction = ClockTime.ToOADate
+                        TimeX = DayFraction * picBox1.Width
                         ' A zero x is taken as an empty sample and repeats the previous point.
                         ' This also catches times within about half a pixel of midnight. Before
-                        ' the first real sample, aX and Comtemp are still 0.
-                        If HHG = 0 Then
-                            TPointArray(i).X = aX
-                            TPointArray(i).Y = Comtemp
-                            Debug.Print(HHG)
+                        ' the first real sample, LastX and LastY are still 0.
+                        If TimeX = 0 Then
+                            TPointArray(i).X = LastX
+                            TPointArray(i).Y = LastY
+                            Debug.Print(TimeX)
                         Else
-                            TPointArray(i).X = HHG
+                            TPointArray(i).X = TimeX
                             TPointArray(i).Y = (sngRange - (eTemp(i) - Val(CobT2.Text))) * sngyScale
-                            Comtemp = (sngRange - (eTemp(i) - Val(CobT2.Text))) * sngyScale
-                            aX = HHG
+                            LastY = (sngRange - (eTemp(i) - Val(CobT2.Text))) * sngyScale
+                            LastX = TimeX
                         End If
                     Next i
                     sngRange = Val(CobH1.Text) - Val(cobH2.Text)
                     sngyScale = picBox1.Height / sngRange
-                    aX = 0
-                    Comtemp = 0
+                    LastX = 0
+                    LastY = 0
                     For i = 0 To XPlot
 
-                        trr = Format(eTime(i), "HH:mm:ss")
-                        AM = trr.ToOADate
-                        HHG = AM * picBox1.Width
-                        If HHG = 0 Then
-                            HPointArray(i).X = aX
-                            HPointArray(i).Y = Comtemp
-                            Debug.Print(HHG)
+                        ClockTime = Format(eTime(i), "HH:mm:ss")
+                        DayFraction = ClockTime.ToOADate
+                        TimeX = DayFraction * picBox1.Width
+                        If TimeX = 0 Then
+                            HPointArray(i).X = LastX
+                            HPointArray(i).Y = LastY
+                            Debug.Print(TimeX)
                         Else
-                            HPointArray(i).X = HHG
+                            HPointArray(i).X = TimeX
                             HPointArray(i).Y = (sngRange - (eHumi(i) - Val(cobH2.Text))) * sngyScale
-                            Comtemp = (sngRange - (eHumi(i) - Val(cobH2.Text))) * sngyScale
-                            aX = HHG
+                            LastY = (sngRange - (eHumi(i) - Val(cobH2.Text))) * sngyScale
+                            LastX = TimeX
                         End If
                     Next i
 
@@ -296,7 +296,7 @@ Partial Public Class frmMain
 
             'Declare a bunch of vars- first ten for outer grids
             Dim i As Integer
-            Dim aX As Integer
+            Dim LastX As Integer
             Dim TgridLines As Pen = New Pen(Color.Red)
             Dim HgridLines As Pen = New Pen(Color.Blue)
             Dim PlotLines As Pen = New Pen(Color.Green)
@@ -310,7 +310,7 @@ Partial Public Class frmMain
             Dim sngxScale As Single
             Dim sngyScale As Single
             Dim sngRange As Single
-            Dim Comtemp As Single
+            Dim LastY As Single
 
             'Set height and width of image/control window and assign image to control
 
@@ -325,9 +325,9 @@ Partial Public Class frmMain
             ReDim HPointArray(PointArray.GetUpperBound(0))
             TgridLines.Width = 2
             PlotLines.Width = 2
-            Dim AM As Double
-            Dim HHG As Integer
-            Dim trr As Date
+            Dim DayFraction As Double
+            Dim TimeX As Integer
+            Dim ClockTime As Date
 
             ' PlotMode 1 to 3 select cases 0 to 2. PlotMode 4 matches no case, so both arrays keep
             ' only their zeroed points. Temperatures, kept in °C, are drawn in the unit shown.
@@ -344,16 +344,16 @@ Partial Public Class frmMain
                         ' limits 50 and -10 and a height of 300, the scale is 5 and 20 maps to 300
                         ' - 30 * 5 = 150.
                         TPointArray(i).Y = picBox1.Height - (TransTemp(eTemp(i)) - Val(CobT2.Text)) * sngyScale
-                        Comtemp = picBox1.Height - (TransTemp(eTemp(i)) - Val(CobT2.Text)) * sngyScale
-                        aX = i * sngxScale
+                        LastY = picBox1.Height - (TransTemp(eTemp(i)) - Val(CobT2.Text)) * sngyScale
+                        LastX = i * sngxScale
                     Next i
                     If Xlength > XPlot Then
                     Else
                         ' This pads from the last sample to index 600 with a repeat of that
                         ' sample, so nothing is drawn past it.
                         For i = Xlength - 1 To XPlot
-                            TPointArray(i).Y = Comtemp
-                            TPointArray(i).X = aX
+                            TPointArray(i).Y = LastY
+                            TPointArray(i).X = LastX
                         Next i
 
                     End If
@@ -363,14 +363,14 @@ Partial Public Class frmMain
                     For i = 0 To Xlength - 1
                         HPointArray(i).X = i * sngxScale
                         HPointArray(i).Y = (picBox1.Height - (eHumi(i) - Val(cobH2.Text)) * sngyScale)
-                        Comtemp = picBox1.Height - (eHumi(i) - Val(cobH2.Text)) * sngyScale
-                        aX = i * sngxScale
+                        LastY = picBox1.Height - (eHumi(i) - Val(cobH2.Text)) * sngyScale
+                        LastX = i * sngxScale
                     Next i
                     If Xlength > XPlot Then
                     Else
                         For i = Xlength - 1 To XPlot
-                            HPointArray(i).Y = Comtemp
-                            HPointArray(i).X = aX
+                            HPointArray(i).Y = LastY
+                            HPointArray(i).X = LastX
                         Next i
                     End If
                 'Draw curve
@@ -384,12 +384,12 @@ Partial Public Class frmMain
                         For i = 0 To Xlength - 1
                             TPointArray(i).X = i * sngxScale
                             TPointArray(i).Y = picBox1.Height - (TransTemp(eTemp(i)) - Val(CobT2.Text)) * sngyScale
-                            Comtemp = picBox1.Height - (TransTemp(eTemp(i)) - Val(CobT2.Text)) * sngyScale
-                            aX = i * sngxScale
+                            LastY = picBox1.Height - (TransTemp(eTemp(i)) - Val(CobT2.Text)) * sngyScale
+                            LastX = i * sngxScale
                         Next i
                         For i = Xlength To XPlot
-                            TPointArray(i).X = aX
-                            TPointArray(i).Y = Comtemp
+                            TPointArray(i).X = LastX
+                            TPointArray(i).Y = LastY
                         Next i
 
                         sngRange = Val(CobH1.Text) - Val(cobH2.Text)
@@ -397,12 +397,12 @@ Partial Public Class frmMain
                         For i = 0 To Xlength - 1
                             HPointArray(i).X = i * sngxScale
                             HPointArray(i).Y = picBox1.Height - (eHumi(i) - Val(cobH2.Text)) * sngyScale
-                            Comtemp = picBox1.Height - (eHumi(i) - Val(cobH2.Text)) * sngyScale
-                            aX = i * sngxScale
+                            LastY = picBox1.Height - (eHumi(i) - Val(cobH2.Text)) * sngyScale
+                            LastX = i * sngxScale
                         Next i
                         For i = Xlength To XPlot
-                            HPointArray(i).X = aX
-                            HPointArray(i).Y = Comtemp
+                            HPointArray(i).X = LastX
+                            HPointArray(i).Y = LastY
                         Next i
                     Else
                         sngRange = Val(CobT1.Text) - Val(CobT2.Text)
@@ -413,8 +413,8 @@ Partial Public Class frmMain
 
                             TPointArray(i).X = i * sngxScale
                             TPointArray(i).Y = picBox1.Height - (TransTemp(eTemp(i)) - Val(CobT2.Text)) * sngyScale
-                            Comtemp = picBox1.Height - (TransTemp(eTemp(i)) - Val(CobT2.Text)) * sngyScale
-                            aX = i * sngxScale
+                            LastY = picBox1.Height - (TransTemp(eTemp(i)) - Val(CobT2.Text)) * sngyScale
+                            LastX = i * sngxScale
                         Next i
                         sngRange = Val(CobH1.Text) - Val(cobH2.Text)
                         sngyScale = picBox1.Height / sngRange
@@ -422,8 +422,8 @@ Partial Public Class frmMain
 
                             HPointArray(i).X = i * sngxScale
                             HPointArray(i).Y = picBox1.Height - (eHumi(i) - Val(cobH2.Text)) * sngyScale
-                            Comtemp = picBox1.Height - (eHumi(i) - Val(cobH2.Text)) * sngyScale
-                            aX = i * sngxScale
+                            LastY = picBox1.Height - (eHumi(i) - Val(cobH2.Text)) * sngyScale
+                            LastX = i * sngxScale
                         Next i
                         Debug.Print(i)
                     End If
@@ -436,40 +436,40 @@ Partial Public Class frmMain
 
                         ' The date is dropped as in PlotData, so x is the time of day times the
                         ' width.
-                        trr = Format(eTime(i), "HH:mm:ss")
-                        AM = trr.ToOADate
-                        HHG = AM * picBox1.Width
+                        ClockTime = Format(eTime(i), "HH:mm:ss")
+                        DayFraction = ClockTime.ToOADate
+                        TimeX = DayFraction * picBox1.Width
                         ' A zero x repeats the previous point instead of jumping back to the left
                         ' edge.
-                        If HHG = 0 Then
-                            TPointArray(i).X = aX
-                            TPointArray(i).Y = Comtemp
-                            Debug.Print(HHG)
+                        If TimeX = 0 Then
+                            TPointArray(i).X = LastX
+                            TPointArray(i).Y = LastY
+                            Debug.Print(TimeX)
                         Else
-                            TPointArray(i).X = HHG
+                            TPointArray(i).X = TimeX
                             TPointArray(i).Y = picBox1.Height - (TransTemp(eTemp(i)) - Val(CobT2.Text)) * sngyScale
-                            Comtemp = picBox1.Height - (TransTemp(eTemp(i)) - Val(CobT2.Text)) * sngyScale
-                            aX = HHG
+                            LastY = picBox1.Height - (TransTemp(eTemp(i)) - Val(CobT2.Text)) * sngyScale
+                            LastX = TimeX
                         End If
                     Next i
                     sngRange = Val(CobH1.Text) - Val(cobH2.Text)
                     sngyScale = picBox1.Height / sngRange
-                    aX = 0
-                    Comtemp = 0
+                    LastX = 0
+                    LastY = 0
                     For i = 0 To XPlot
 
-                        trr = Format(eTime(i), "HH:mm:ss")
-                        AM = trr.ToOADate
-                        HHG = AM * picBox1.Width
-                        If HHG = 0 Then
-                            HPointArray(i).X = aX
-                            HPointArray(i).Y = Comtemp
-                            Debug.Print(HHG)
+                        ClockTime = Format(eTime(i), "HH:mm:ss")
+                        DayFraction = ClockTime.ToOADate
+                        TimeX = DayFraction * picBox1.Width
+                        If TimeX = 0 Then
+                            HPointArray(i).X = LastX
+                            HPointArray(i).Y = LastY
+                            Debug.Print(TimeX)
                         Else
-                            HPointArray(i).X = HHG
+                            HPointArray(i).X = TimeX
                             HPointArray(i).Y = picBox1.Height - (eHumi(i) - Val(cobH2.Text)) * sngyScale
-                            Comtemp = picBox1.Height - (eHumi(i) - Val(cobH2.Text)) * sngyScale
-                            aX = HHG
+                            LastY = picBox1.Height - (eHumi(i) - Val(cobH2.Text)) * sngyScale
+                            LastX = TimeX
                         End If
                     Next i
 
@@ -521,8 +521,8 @@ Partial Public Class frmMain
                 Else
                     ' With tracing off, the marker sits on the x of the last point drawn, which is
                     ' the last sample or its padded repeat.
-                    dashedT(0).X = aX
-                    dashedT(1).X = aX
+                    dashedT(0).X = LastX
+                    dashedT(1).X = LastX
                     dashedT(0).Y = 0
                     dashedT(1).Y = picBox1.Height
                     gr.DrawLines(TgridLines, dashedT)

@@ -84,7 +84,7 @@ Public Class FloorLifeTests
         NewStart(Nothing)
         Run(Sub()
                 Main.Show()
-                Main.Button3.PerformClick()
+                Main.btnUnit.PerformClick()
                 Dim counter As frmLimitCounter = OpenCounter(Enumerable.Repeat(50.0, 6).ToArray(), {30, 20, 26, 24, 25, 20})
                 counter.OptTemp.Checked = True
                 counter.txtValue.Text = "77"

@@ -18,10 +18,10 @@ Public Class LinkModeTests
                     WaitFor(Function() Main.lblTime1.Text = Format(CDate(Main.dtDispBuf.Rows(0)("aTime")), "HH:mm:ss"))
                     ' A zoom keeps its manual mode over the next ticks, so a second press zooms further.
                     WaitFor(Function() Main.dtDispBuf.Rows.Count >= 4)
-                    Main.Button1.PerformClick()
+                    Main.btnLarge.PerformClick()
                     Dim shownTime As String = Main.lblTime.Text
                     WaitFor(Function() Main.lblTime.Text <> shownTime)
-                    Main.Button1.PerformClick()
+                    Main.btnLarge.PerformClick()
                     Assert.Equal(50, Main.HScrollBar1.LargeChange)
                     Answers.Enqueue("Yes")
                     Answers.Enqueue(saved)
@@ -59,7 +59,7 @@ Public Class LinkModeTests
                     StartLinkMode()
                     WaitFor(Function() Main.lblTemp.Text = "-25")
                     Assert.Equal("40", Main.lblHumi.Text)
-                    Main.Button3.PerformClick()
+                    Main.btnUnit.PerformClick()
                     WaitFor(Function() Main.lblTemp.Text = "-13")
                     ' Shown in degrees F, logged in degrees C as every other reading.
                     Dim logged As Integer = Main.dtDispBuf.Rows.Count

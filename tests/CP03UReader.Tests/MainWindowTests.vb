@@ -146,8 +146,8 @@ Public Class MainWindowTests
                 Assert.Equal(25, Main.CobH1.Items(Main.CobH1.Items.Count - 1))
                 Assert.Equal("74.0", Main.lblH8.Text)
 
-                Main.Button1.PerformClick()
-                Main.Button1.PerformClick()
+                Main.btnLarge.PerformClick()
+                Main.btnLarge.PerformClick()
                 Assert.Equal("2026-12-14" & vbCrLf & "13:00", Main.lblTime1.Text)
                 Assert.Equal("2026-12-14" & vbCrLf & "13:50", Main.lblTime7.Text)
                 Pointer(Main.HScrollBar1, Main.HScrollBar1.Width - 4, 5, True)
@@ -164,8 +164,8 @@ Public Class MainWindowTests
                 OpenFile(RecFile("four.rec", HumiTempTime, 4))
                 Pointer(Main.lblTime, 1, 1)
                 Windows.Forms.Application.DoEvents()
-                Main.Button6.PerformClick()
-                Assert.Equal(Color.DarkOrchid, Main.Button6.BackColor)
+                Main.btnTrace.PerformClick()
+                Assert.Equal(Color.DarkOrchid, Main.btnTrace.BackColor)
                 ' The pointer passes over the chart and leaves it straight up before the window takes
                 ' the moves, as the tooltip shown under it would keep it busy.
                 Dim x As Integer = Main.picBox1.Width * 3 \ 4
@@ -176,22 +176,22 @@ Public Class MainWindowTests
                 Assert.Equal(Afternoon.AddMinutes(3).ToString(), Main.lblTime.Text)
                 Assert.Equal(Color.Red.ToArgb(), CType(Main.picBox1.Image, Bitmap).GetPixel(x, 20).ToArgb())
 
-                Main.Button3.PerformClick()
+                Main.btnUnit.PerformClick()
                 Pointer(Main.picBox1, x, 200)
                 Pointer(Main.picBox1, x, -10)
                 WaitFor(Function() Main.lblTemp.Text = "74.3")
                 ' The curve is drawn in the unit shown: 22.5 degrees C at 72.5 on the scale of 0 to 180.
                 Dim y As Integer = Main.picBox1.Height - 72.5 * Main.picBox1.Height / 180
                 Assert.Equal(Color.Red.ToArgb(), CType(Main.picBox1.Image, Bitmap).GetPixel(Main.picBox1.Width \ 2 + 10, y).ToArgb())
-                Main.Button6.PerformClick()
-                Assert.Equal(Color.LightGray, Main.Button6.BackColor)
+                Main.btnTrace.PerformClick()
+                Assert.Equal(Color.LightGray, Main.btnTrace.BackColor)
                 Pointer(Main.picBox1, 10, 100)
                 Pointer(Main.picBox1, 10, -10)
                 Windows.Forms.Application.DoEvents()
                 Assert.Equal("43.5", Main.lblHumi.Text)
 
                 ' Dragged past the chart's left edge, the trace stays on the first reading.
-                Main.Button6.PerformClick()
+                Main.btnTrace.PerformClick()
                 Pointer(Main.picBox1, 10, 100)
                 Xdotool("mousedown 1")
                 Pointer(Main.picBox1, -30, 100)
@@ -205,7 +205,7 @@ Public Class MainWindowTests
         NewStart(Nothing)
         Run(Sub()
                 Main.Show()
-                Main.Button3.PerformClick()
+                Main.btnUnit.PerformClick()
                 Assert.Equal("˚F", Main.lblT10.Text)
                 Assert.Equal("180", Main.CobT1.Text)
                 Assert.Equal(180, Main.CobT1.Items(0))
@@ -219,7 +219,7 @@ Public Class MainWindowTests
                 Assert.Equal("˚F", Main.lblT10.Text)
                 Assert.Equal("180", Main.CobT1.Text)
                 Assert.Equal("Room 2", Main.txtNote.Text)
-                Main.Button3.PerformClick()
+                Main.btnUnit.PerformClick()
                 Assert.Equal("˚C", Main.lblT10.Text)
                 Assert.Equal("100", Main.CobT1.Text)
             End Sub)
